@@ -1,0 +1,40 @@
+Partial Module CodeAlg
+    Friend WithEvents Главное_окно0Главное_меню0 As runMM
+    Friend WithEvents Главное_окно0Основная_панель0 As runP
+    Friend WithEvents Главное_окно0Кнопки3 As runB
+    Friend WithEvents Главное_окно0Кнопки4 As runB
+    Friend WithEvents Главное_окно0Кнопки5 As runB
+    Friend WithEvents Главное_окно0Кнопки6 As runB
+    Friend WithEvents Главное_окно0Кнопки7 As runB
+    Friend WithEvents Главное_окно0Кнопки8 As runB
+    Friend WithEvents Главное_окно0Кнопки9 As runB
+    Friend WithEvents Главное_окно0Кнопки10 As runB
+    Friend WithEvents Главное_окно0Кнопки11 As runB
+    Friend WithEvents Главное_окно0Кнопки12 As runB
+    Friend WithEvents Главное_окно0Кнопки13 As runB
+    Friend WithEvents Главное_окно0Кнопки14 As runB
+    Friend WithEvents Главное_окно0Кнопки15 As runB
+    Friend WithEvents Главное_окно0Кнопки16 As runB
+    Friend WithEvents Главное_окно0Кнопки17 As runB
+    Friend WithEvents Главное_окно0Кнопки18 As runB
+    Friend WithEvents Главное_окно0Кнопки19 As runB
+    Friend WithEvents Главное_окно0Кнопки20 As runB
+    Friend WithEvents Главное_окно0Значение_кнопки2 As runM
+    Friend WithEvents Главное_окно0Значение_кнопки3 As runM
+    Friend WithEvents Главное_окно0Значение_кнопки4 As runM
+    Friend WithEvents Главное_окно0Значение_кнопки5 As runM
+    Friend WithEvents Главное_окно0Значение_кнопки6 As runM
+    Friend WithEvents Главное_окно0Значение_кнопки7 As runM
+    Friend WithEvents Главное_окно0Значение_кнопки8 As runM
+    Friend WithEvents Главное_окно0Значение_кнопки9 As runM
+    Friend WithEvents Главное_окно0Значение_кнопки10 As runM
+    Friend WithEvents Главное_окно0Значение_кнопки11 As runM
+    Friend WithEvents Главное_окно0Значение_кнопки12 As runM
+    Friend WithEvents Главное_окно0Значение_кнопки13 As runM
+    Friend WithEvents Главное_окно0Значение_кнопки14 As runM
+    Friend WithEvents Главное_окно0Значение_кнопки15 As runM
+    Friend WithEvents Главное_окно0Значение_кнопки16 As runM
+    Friend WithEvents Главное_окно0Значение_окна0 As runM
+    Friend WithEvents Главное_окно0координатаX0 As runM
+
+End Module
