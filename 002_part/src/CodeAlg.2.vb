@@ -16,7 +16,7 @@ Partial Module CodeAlg
     ''' when the module starts. CnMn is read only once, so this field keeps whatever menu it held at
     ''' that moment.
     ''' </summary>
-    Public Главное_окно0ПКМ_для_кнопок0CnMn As ContextMenu = Главное_окно0ПКМ_для_кнопок0.CnMn 'Определяем контестменю
+    Public WithEvents Главное_окно0ПКМ_для_кнопок0CnMn As ContextMenuStrip = Главное_окно0ПКМ_для_кнопок0.CnMn 'Определяем контестменю
     ''' <summary>
     ''' Every field here uses As New at module level. So all of these objects, for every window, are
     ''' built together the first time any member of the module is used, not when their window opens.

@@ -1,5 +1,4 @@
 Partial Module CodeAlg
-Public WithEvents Главное_окно0Кнопки2 As runB
 
 ''' <summary>
 ''' Only a window marked as main ends the program when disposed. Disposing any other window does

@@ -1,8 +1,4 @@
 Partial Module CodeAlg
-    Public WithEvents Главное_окно0Значение_кнопки17 As runM
-    Public WithEvents Главное_окно0Значение_кнопки18 As runM
-    Public WithEvents Главное_окно0Значение_кнопки19 As runM
-    Public WithEvents Главное_окно0Значение_кнопки20 As runM
 
     Sub Главное_окно0Значение_кнопки17_Changedvalue(ByVal sender As Object, ByVal e As EventArgs) Handles Главное_окно0Значение_кнопки17.ChangedValue
         ' Handlers return at once while RunProj.isINITIALIZATED is set, so values assigned during
