@@ -27,11 +27,11 @@ Partial Module CodeAlg
         If RunProj.isINITIALIZATED Then Return
         Dim Obj = New PropertysSobyt(Главное_окно0Фоновый_рисунок0.MyObj, e, Nothing, "Отжатие кнопки мыши")
 
-        ' Release reads settings item 8, not 9. When that value is "1" or "2", the cursor and drag
-        ' flag stay as they are.
-        If Not returnBoolean(UCase(RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Split(RunProj.GetObjFromUniqName("Главное окно.Значения окна").Props.Itemsitem(8), "=", 2)) = UCase("1")) Then
+        ' Release reads settings item 9, the border, as MouseDown does. When that value is "1" or
+        ' "2", no drag was started, so the cursor and drag flag stay as they are.
+        If Not returnBoolean(UCase(RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Split(RunProj.GetObjFromUniqName("Главное окно.Значения окна").Props.Itemsitem(9), "=", 2)) = UCase("1")) Then
 
-            If Not returnBoolean(UCase(RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Split(RunProj.GetObjFromUniqName("Главное окно.Значения окна").Props.Itemsitem(8), "=", 2)) = UCase("2")) Then
+            If Not returnBoolean(UCase(RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Split(RunProj.GetObjFromUniqName("Главное окно.Значения окна").Props.Itemsitem(9), "=", 2)) = UCase("2")) Then
                 RunProj.GetObjFromUniqName("Главное окно.Фоновый рисунок").Props.Cursor = "обычный"
                 RunProj.GetObjFromUniqName("Главное окно.Перемещение").Props.Value = ""
             End If
