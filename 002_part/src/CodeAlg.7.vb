@@ -326,12 +326,13 @@ peremens.RunProj.GetObjFromUniqName("Главное окно.Значение о
 Sobyt.Zavershit()
 End Sub
 
-Public Sub Главное_окно0Кнопки2_Mousedown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Главное_окно0Кнопки2.MouseDown
+Public Sub Главное_окно0Кнопки2_Mousedown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Главное_окно0Кнопки1.MouseDown, Главное_окно0Кнопки2.MouseDown, Главное_окно0Кнопки3.MouseDown, Главное_окно0Кнопки4.MouseDown, Главное_окно0Кнопки5.MouseDown, Главное_окно0Кнопки6.MouseDown, Главное_окно0Кнопки7.MouseDown, Главное_окно0Кнопки8.MouseDown, Главное_окно0Кнопки9.MouseDown, Главное_окно0Кнопки10.MouseDown, Главное_окно0Кнопки11.MouseDown
 If peremens.RunProj.isINITIALIZATED = True Then
 Exit Sub
 End If
 Dim Sobyt As PropertysSobyt
-Sobyt = New PropertysSobyt(Главное_окно0Кнопки2.MyObj, e, Nothing, "Нажатие кнопки мыши")
+' The event object is built from the pressed button itself, so this one handler serves every button.
+Sobyt = New PropertysSobyt(CType(sender, runB).MyObj, e, Nothing, "Нажатие кнопки мыши")
 ' The "Нажата" state and the press coordinates are saved so later handlers can measure the drag
 ' from this point.
 peremens.RunProj.GetObjFromUniqName("Главное окно.Перемещение").Props.Value = "Нажата"
@@ -345,6 +346,60 @@ peremens.RunProj.GetObjFromUniqName("Главное окно.ПКМ для кн�
 ' The stretch handle and the bottom-right marker are hidden while a drag is being prepared.
 peremens.RunProj.GetObjFromUniqName("Главное окно.Растяжка кнопки").Props.Visible = "Нет"
 peremens.RunProj.GetObjFromUniqName("Главное окно.Справа снизу").Props.Visible = "Нет"
+Sobyt.Zavershit()
+End Sub
+
+Public Sub Главное_окно0Кнопки_Mouseenter(sender As Object, e As System.EventArgs) Handles Главное_окно0Кнопки1.MouseEnter, Главное_окно0Кнопки2.MouseEnter, Главное_окно0Кнопки3.MouseEnter, Главное_окно0Кнопки4.MouseEnter, Главное_окно0Кнопки5.MouseEnter, Главное_окно0Кнопки6.MouseEnter, Главное_окно0Кнопки7.MouseEnter, Главное_окно0Кнопки8.MouseEnter, Главное_окно0Кнопки9.MouseEnter, Главное_окно0Кнопки10.MouseEnter, Главное_окно0Кнопки11.MouseEnter
+If peremens.RunProj.isINITIALIZATED = True Then
+Exit Sub
+End If
+Dim Sobyt As PropertysSobyt
+Sobyt = New PropertysSobyt(CType(sender, runB).MyObj, e, Nothing, "Наведение курсора")
+' Entering a button clears the flag, so a drag left over from an earlier press ends here.
+peremens.RunProj.GetObjFromUniqName("Главное окно.Перемещение").Props.Value = ""
+Sobyt.Zavershit()
+End Sub
+
+Public Sub Главное_окно0Кнопки_Mousemove(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Главное_окно0Кнопки1.MouseMove, Главное_окно0Кнопки2.MouseMove, Главное_окно0Кнопки3.MouseMove, Главное_окно0Кнопки4.MouseMove, Главное_окно0Кнопки5.MouseMove, Главное_окно0Кнопки6.MouseMove, Главное_окно0Кнопки7.MouseMove, Главное_окно0Кнопки8.MouseMove, Главное_окно0Кнопки9.MouseMove, Главное_окно0Кнопки10.MouseMove, Главное_окно0Кнопки11.MouseMove
+If peremens.RunProj.isINITIALIZATED = True Then
+Exit Sub
+End If
+Dim Sobyt As PropertysSobyt
+Sobyt = New PropertysSobyt(CType(sender, runB).MyObj, e, Nothing, "Движение курсора")
+' While the button is pressed it moves by the mouse's offset from the press point. The point is
+' inside the button, which moves with the mouse, so it is not updated here.
+If peremens.returnBoolean(UCase(peremens.RunProj.GetObjFromUniqName("Главное окно.Перемещение").Props.Value) = UCase("Нажата")) Then
+peremens.RunProj.GetObjFromUniqName("Главное окно.Кнопки[" & Sobyt.MyObj.obj.Props.Index & "]").Props.X = peremens.ToDouble(peremens.RunProj.GetObjFromUniqName("Главное окно.Кнопки[" & Sobyt.MyObj.obj.Props.Index & "]").Props.X) + (peremens.ToDouble(Sobyt.ParamyUp(peremens.MyZnak & "МЫШЬ X")) - peremens.ToDouble(peremens.RunProj.GetObjFromUniqName("Главное окно.координатаX").Props.Value))
+peremens.RunProj.GetObjFromUniqName("Главное окно.Кнопки[" & Sobyt.MyObj.obj.Props.Index & "]").Props.Y = peremens.ToDouble(peremens.RunProj.GetObjFromUniqName("Главное окно.Кнопки[" & Sobyt.MyObj.obj.Props.Index & "]").Props.Y) + (peremens.ToDouble(Sobyt.ParamyUp(peremens.MyZnak & "МЫШЬ Y")) - peremens.ToDouble(peremens.RunProj.GetObjFromUniqName("Главное окно.координатаY").Props.Value))
+End If
+Sobyt.Zavershit()
+End Sub
+
+Public Sub Главное_окно0Кнопки_Mouseup(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Главное_окно0Кнопки1.MouseUp, Главное_окно0Кнопки2.MouseUp, Главное_окно0Кнопки3.MouseUp, Главное_окно0Кнопки4.MouseUp, Главное_окно0Кнопки5.MouseUp, Главное_окно0Кнопки6.MouseUp, Главное_окно0Кнопки7.MouseUp, Главное_окно0Кнопки8.MouseUp, Главное_окно0Кнопки9.MouseUp, Главное_окно0Кнопки10.MouseUp, Главное_окно0Кнопки11.MouseUp
+If peremens.RunProj.isINITIALIZATED = True Then
+Exit Sub
+End If
+Dim Sobyt As PropertysSobyt
+Sobyt = New PropertysSobyt(CType(sender, runB).MyObj, e, Nothing, "Отжатие кнопки мыши")
+peremens.RunProj.GetObjFromUniqName("Главное окно.Перемещение").Props.Value = ""
+peremens.RunProj.GetObjFromUniqName("Главное окно.Кнопки[" & Sobyt.MyObj.obj.Props.Index & "]").Props.Cursor = "обычный"
+' The released button becomes the selected one: its stored value is loaded into the preview list
+' before the number is set, so the editor and the table read this button's values.
+peremens.RunProj.GetObjFromUniqName("Главное окно.Предварительный список").Props.Items = peremens.RunProj.GetObjFromUniqName("Главное окно.Значение кнопки[" & Sobyt.MyObj.obj.Props.Index & "]").Props.Value
+peremens.RunProj.GetObjFromUniqName("Главное окно.Номер кнопки").Props.Value = Sobyt.MyObj.obj.Props.Index
+' The frame lies one pixel outside the button on each side, the inverse of the inset made when a
+' button is created, and the handle sits on the frame's bottom-right corner.
+peremens.RunProj.GetObjFromUniqName("Главное окно.Растяжка кнопки").Props.X = peremens.ToDouble(peremens.RunProj.GetObjFromUniqName("Главное окно.Кнопки[" & Sobyt.MyObj.obj.Props.Index & "]").Props.X) - peremens.ToDouble("1")
+peremens.RunProj.GetObjFromUniqName("Главное окно.Растяжка кнопки").Props.Y = peremens.ToDouble(peremens.RunProj.GetObjFromUniqName("Главное окно.Кнопки[" & Sobyt.MyObj.obj.Props.Index & "]").Props.Y) - peremens.ToDouble("1")
+peremens.RunProj.GetObjFromUniqName("Главное окно.Растяжка кнопки").Props.Width = peremens.ToDouble(peremens.RunProj.GetObjFromUniqName("Главное окно.Кнопки[" & Sobyt.MyObj.obj.Props.Index & "]").Props.Width) + peremens.ToDouble("2")
+peremens.RunProj.GetObjFromUniqName("Главное окно.Растяжка кнопки").Props.Height = peremens.ToDouble(peremens.RunProj.GetObjFromUniqName("Главное окно.Кнопки[" & Sobyt.MyObj.obj.Props.Index & "]").Props.Height) + peremens.ToDouble("2")
+peremens.RunProj.GetObjFromUniqName("Главное окно.Справа снизу").Props.X = peremens.ToDouble(peremens.RunProj.GetObjFromUniqName("Главное окно.Растяжка кнопки").Props.X) + peremens.ToDouble(peremens.RunProj.GetObjFromUniqName("Главное окно.Растяжка кнопки").Props.Width) - peremens.ToDouble("1")
+peremens.RunProj.GetObjFromUniqName("Главное окно.Справа снизу").Props.Y = peremens.ToDouble(peremens.RunProj.GetObjFromUniqName("Главное окно.Растяжка кнопки").Props.Y) + peremens.ToDouble(peremens.RunProj.GetObjFromUniqName("Главное окно.Растяжка кнопки").Props.Height) - peremens.ToDouble("1")
+peremens.RunProj.GetObjFromUniqName("Главное окно.Растяжка кнопки").Props.Visible = "Да"
+peremens.RunProj.GetObjFromUniqName("Главное окно.Справа снизу").Props.Visible = "Да"
+peremens.RunProj.GetObjFromUniqName("Главное окно.Ширина и Высота").Props.Visible = "Нет"
+' As after a resize, the table and the stored position are refreshed from the button.
+CodeAlg.Главное_окно0Без_промедлений0_Click(Главное_окно0Без_промедлений0, Nothing)
 Sobyt.Zavershit()
 End Sub
 
