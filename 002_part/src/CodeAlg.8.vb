@@ -54,6 +54,14 @@ Partial Module CodeAlg
 
         sob.Zavershit()
     End Sub
+    Sub О_программе0Кнопка10_Click(ByVal sender As Object, ByVal e As EventArgs) Handles О_программе0Кнопка10.Click
+        If RunProj.isINITIALIZATED Then Exit Sub
+        Dim sob As New PropertysSobyt(О_программе0Кнопка10.MyObj, e, Nothing, "Клик")
+
+        RunProj.GetObjFromUniqName("О программе.О программе").Props.Visible = "Нет"
+
+        sob.Zavershit()
+    End Sub
     Sub Главное_окно0Фоновый_рисунок0_Mousedown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Главное_окно0Фоновый_рисунок0.MouseDown
         If RunProj.isINITIALIZATED Then Exit Sub
         Dim sob As New PropertysSobyt(Главное_окно0Фоновый_рисунок0.MyObj, e, Nothing, "Нажатие кнопки мыши")
