@@ -31,9 +31,9 @@ Partial Module CodeAlg
         If RunProj.isINITIALIZATED Then Exit Sub
         Dim rez As New PropertysSobyt(CType(Главное_окно0МенюФайл_Пункт30, runMMs).MyObj, e, Nothing, "Клик")
 
-        ' Runs from the stored counter and stops only when its text equals "20", so the counter
-        ' has to land on exactly "20". Starting from "1", it clears and hides buttons 1 to 19.
-        While returnBoolean(RunProj.GetObjFromUniqName("Главное окно.ЦиклУдаленияНомерКнопки").Props.Value <> "20")
+        ' Runs from the stored counter and stops only when its text equals "21", so the counter
+        ' has to land on exactly "21". Starting from "1", it clears and hides buttons 1 to 20.
+        While returnBoolean(RunProj.GetObjFromUniqName("Главное окно.ЦиклУдаленияНомерКнопки").Props.Value <> "21")
             ' Lets the window keep handling messages while the buttons are cleared one by one.
             Application.DoEvents()
 
@@ -49,7 +49,7 @@ Partial Module CodeAlg
         RunProj.GetObjFromUniqName("Главное окно.История создания кнопок").Props.Itemsremove("")
 
         RunProj.GetObjFromUniqName("Главное окно.Последняя созданная кнопка").Props.Value = "0"
-        ' The loop leaves the counter at "20", so it goes back to "1" here. Otherwise the next
+        ' The loop leaves the counter at "21", so it goes back to "1" here. Otherwise the next
         ' reset would skip the loop entirely.
         RunProj.GetObjFromUniqName("Главное окно.ЦиклУдаленияНомерКнопки").Props.Value = "1"
         RunProj.GetObjFromUniqName("Главное окно.Номер кнопки").Props.Value = ""
