@@ -32,6 +32,8 @@ Partial Module CodeAlg
         ' no leaves the action list as it was.
         If returnBoolean(UCase(RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Substring(RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Split(RunProj.GetObjFromUniqName("Главное окно.Предварительный список").Props.Itemsitem(7), "=", 2), 1, 2)) = UCase("op")) Then
             RunProj.GetObjFromUniqName("Редактор кнопок.Список действий").Props.Selectedindex = 0
+            ' A file action clears the checkbox that a registry button may have left checked.
+            RunProj.GetObjFromUniqName("Редактор кнопок.Использование реестра").Props.Checked = "Нет"
             ' The path is piece 2 of entry 7 split on the apostrophe.
             RunProj.GetObjFromUniqName("Редактор кнопок.Путь к файлу или папке").Props.Text = RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Split(RunProj.GetObjFromUniqName("Главное окно.Предварительный список").Props.Itemsitem(7), "'", 2)
         Else
