@@ -229,7 +229,18 @@ Partial Module CodeAlg
         RunProj.GetObjFromUniqName("Главное окно.Фоновый рисунок").Props.Backcolor = RunProj.GetObjFromUniqName("Настройки окна.Квадратик фона").Props.Backcolor
 
 
-        ' This copy-back must stay after every Itemsitem write above, or those edits are lost.
+        If returnBoolean(UCase(RunProj.GetObjFromUniqName("Настройки окна.Поверх всех окон").Props.Checked) = UCase("Да")) Then
+
+            RunProj.GetObjFromUniqName("Главное окно.Таблица параметров окна").Props.Itemvalue(6, 1) = "да"
+            RunProj.GetObjFromUniqName("Главное окно.Значения окошка").Props.Itemsitem(8) = "mainwindow=yes"
+
+        Else
+            RunProj.GetObjFromUniqName("Главное окно.Таблица параметров окна").Props.Itemvalue(6, 1) = "нет"
+            RunProj.GetObjFromUniqName("Главное окно.Значения окошка").Props.Itemsitem(8) = "mainwindow=no"
+        End If
+
+        ' This copy-back must stay after every Itemsitem write above, the topmost choice in slot 8
+        ' included, or those edits are lost.
         ' Slot map: 1 slidefon, 2 fonebutton, 3 audio, 4 color, 5 effect, 6 name, 7 fone, 8
         ' mainwindow, 9 style.
         RunProj.GetObjFromUniqName("Главное окно.Значение окна").Props.Value = RunProj.GetObjFromUniqName("Главное окно.Значения окошка").Props.Items
@@ -241,15 +252,6 @@ Partial Module CodeAlg
 
         RunProj.GetObjFromUniqName("Главное окно.Таблица параметров окна").Props.Itemvalue(5, 1) = RunProj.GetObjFromUniqName("Настройки окна.СписокЭффектов").Props.Selecteditem
 
-        If returnBoolean(UCase(RunProj.GetObjFromUniqName("Настройки окна.Поверх всех окон").Props.Checked) = UCase("Да")) Then
-
-            RunProj.GetObjFromUniqName("Главное окно.Таблица параметров окна").Props.Itemvalue(6, 1) = "да"
-            RunProj.GetObjFromUniqName("Главное окно.Значения окошка").Props.Itemsitem(8) = "mainwindow=yes"
-
-        Else
-            RunProj.GetObjFromUniqName("Главное окно.Таблица параметров окна").Props.Itemvalue(6, 1) = "нет"
-            RunProj.GetObjFromUniqName("Главное окно.Значения окошка").Props.Itemsitem(8) = "mainwindow=no"
-        End If
         ' The last background and track are saved as bare file names whatever background type or
         ' media setting was chosen.
         If returnBoolean(RunProj.GetObjFromUniqName("Настройки окна.Имя фонового рисунка").Props.Text <> "") Then
