@@ -151,4 +151,18 @@ Partial Module CodeAlg
         'КонецРазработчикДобавлено
     End Sub
 
+    Private Sub Интервал0Кнопка10_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Интервал0Кнопка10.Click
+        If RunProj.isINITIALIZATED Then Exit Sub
+        'РазработчикДобавлено
+        Dim s As New PropertysSobyt(Интервал0Кнопка10.MyObj, e, Nothing, "Клик")
+
+        ' The seconds typed are kept in milliseconds, so 2.5 is stored as 2500; Save writes them into
+        ' the slide setting.
+        RunProj.GetObjFromUniqName("Интервал.Память интервала").Props.Value = ToDouble(RunProj.GetObjFromUniqName("Интервал.Количество секунд").Props.Text) * ToDouble("1000")
+        RunProj.GetObjFromUniqName("Интервал.Интервал").Props.Visible = "Нет"
+        s.Zavershit()
+
+        'КонецРазработчикДобавлено
+    End Sub
+
 End Module
