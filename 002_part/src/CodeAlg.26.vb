@@ -36,9 +36,9 @@ Partial Module CodeAlg
                 End If
                 RunProj.GetObjFromUniqName("Компиляция.ЦиклКомпилирования").Props.Value = peremens.ToDouble(RunProj.GetObjFromUniqName("Компиляция.ЦиклКомпилирования").Props.Value) + peremens.ToDouble("1")
             End While
-            ' This cuts 4 characters starting at the text length minus 3, so a 50-character text
-            ' loses its tail from position 47.
-            RunProj.GetObjFromUniqName("Компиляция.Текстовый документ1").Props.Text = RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Remove(RunProj.GetObjFromUniqName("Компиляция.Текстовый документ1").Props.Text, peremens.ToDouble(RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Charslength(RunProj.GetObjFromUniqName("Компиляция.Текстовый документ1").Props.Text)) - peremens.ToDouble("3"), 4)
+            ' This cuts the "/" after the last button value, so a 50-character text ending in "/"
+            ' loses position 50; with no button there is no "/" and nothing is cut.
+            If peremens.returnBoolean(RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Substring(RunProj.GetObjFromUniqName("Компиляция.Текстовый документ1").Props.Text, RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Charslength(RunProj.GetObjFromUniqName("Компиляция.Текстовый документ1").Props.Text), 1) = "/") Then RunProj.GetObjFromUniqName("Компиляция.Текстовый документ1").Props.Text = RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Remove(RunProj.GetObjFromUniqName("Компиляция.Текстовый документ1").Props.Text, peremens.ToDouble(RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Charslength(RunProj.GetObjFromUniqName("Компиляция.Текстовый документ1").Props.Text)), 1)
             RunProj.GetObjFromUniqName("Распаковка.Надпись7").Props.Text = peremens.Papks(LCase("папка проекта")) & "\Compil\" & "\compil.dll"
             RunProj.GetObjFromUniqName("Распаковка.Надпись6").Props.Text = RunProj.GetObjFromUniqName("Компиляция.Путь сохранения готовой программы").Props.Text
             RunProj.GetObjFromUniqName("_Полезные объекты._Файлы и папки").Props.Saveinfile(RunProj.GetObjFromUniqName("Компиляция.Путь сохранения готовой программы").Props.Text & "\" & "autorun.dll", RunProj.GetObjFromUniqName("Компиляция.Текстовый документ1").Props.Text, "по умолчанию")
@@ -81,6 +81,14 @@ lbll1:
             RunProj.GetObjFromUniqName("Компиляция.Компиляция").Props.Visible = "Нет"
         End If
         ' Closes the event opened at the start, on both branches.
+        se1.Zavershit()
+    End Sub
+
+    Public Sub Распаковка0Надпись70_Created(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Распаковка0Надпись70.Created
+        If RunProj.isINITIALIZATED = True Then Exit Sub
+        Dim se1 As New PropertysSobyt(Распаковка0Надпись70.MyObj, e, Nothing, "Создание")
+        ' The label holds the path of the packed player from the start, as compiling writes it.
+        RunProj.GetObjFromUniqName("Распаковка.Надпись7").Props.Text = peremens.Papks(LCase("папка проекта")) & "\Compil\" & "\compil.dll"
         se1.Zavershit()
     End Sub
 End Module
