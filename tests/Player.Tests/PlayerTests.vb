@@ -133,7 +133,7 @@ Public Class PlayerTests
     Public Sub MessageButtonShowsTheTextWithItsTitle()
         VDomene(Sub()
                     Zapustit(Okno(), Knopka(40, "no"), Knopka(235, "msg'О диске-Версия 1.0, для всех"))
-                    Dim seen = SoobshenieOtKlika(Knopki(2))
+                    Dim seen = Soobshenie(AddressOf Knopki(2).PerformClick)
                     Assert.Equal("О диске", seen(0))
                     Assert.Contains("Версия 1.0, для всех", seen)
                     Assert.Contains("Information", seen)
@@ -227,22 +227,7 @@ Public Class PlayerTests
     Public Sub ClosingTheWindowEndsTheProgram()
         VDomene(Sub()
                     File.WriteAllText(Path.Combine(Papka, "autorun.dll"), Okno() & "<razryv>" & Knopka(40, "no"))
-                    Dim timedOut As Boolean = False
-                    Dim close As New Timer With {.Interval = 300}
-                    AddHandler close.Tick, Sub()
-                                               close.Stop()
-                                               GlavnoeOkno().Close()
-                                           End Sub
-                    Dim guard As New Timer With {.Interval = 10000}
-                    AddHandler guard.Tick, Sub()
-                                               timedOut = True
-                                               Application.ExitThread()
-                                           End Sub
-                    close.Start()
-                    guard.Start()
-                    Start.Main()
-                    guard.Stop()
-                    Assert.False(timedOut)
+                    Assert.True(Zavershaetsya(AddressOf Start.Main, Sub() GlavnoeOkno().Close()))
                     Assert.False(GlavnoeOkno().Visible)
                 End Sub)
     End Sub

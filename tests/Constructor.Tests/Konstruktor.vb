@@ -1,0 +1,50 @@
+''' <summary>Helpers that use the constructor as a person does.</summary>
+Module Konstruktor
+    Function Knopki(n As Integer) As runB
+        Return Obj(Of runB)("Главное окно.Кнопки[" & n & "]")
+    End Function
+
+    Function Znachenie(name As String) As String
+        Return CStr(Obj(Of runM)(name).Props.Value)
+    End Function
+
+    ''' <summary>Presses on the design surface, drags a frame and releases: a new button.</summary>
+    Sub Narisovat(x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer)
+        Dim fon = Obj(Of runPb)("Главное окно.Фоновый рисунок")
+        Mysh(fon, "OnMouseDown", x1, y1)
+        Mysh(fon, "OnMouseMove", x2, y2)
+        Mysh(fon, "OnMouseUp", x2, y2)
+    End Sub
+
+    ''' <summary>Presses a button and releases it where it was: the button is selected.</summary>
+    Sub Vybrat(n As Integer)
+        Mysh(Knopki(n), "OnMouseDown", 3, 3)
+        Mysh(Knopki(n), "OnMouseUp", 3, 3)
+    End Sub
+
+    ''' <summary>Clicks a menu item, button or label of the constructor by its unique name.</summary>
+    Sub Klik(name As String)
+        Dim o As Object = RunProj.GetObjFromUniqName(name)
+        If TypeOf o Is ToolStripItem Then
+            DirectCast(o, ToolStripItem).PerformClick()
+        Else
+            Podnyat(o, "OnClick", EventArgs.Empty)
+        End If
+    End Sub
+
+    Function Tablica(name As String, row As Integer) As String
+        Return CStr(Obj(Of runTl)("Главное окно." & name).Props.Itemvalue(row, 1))
+    End Function
+End Module
+
+''' <summary>Answers the modal dialogs that the constructor opens, as a person would.</summary>
+Module Dialogi
+    ''' <summary>Does the action while the dialog window it opens is confirmed or cancelled.</summary>
+    Sub OtvetitDialogu(act As Action, result As DialogResult)
+        SOknom(act, Function(f)
+                        If TypeOf f Is runF OrElse Not f.Visible Then Return False
+                        f.DialogResult = result
+                        Return True
+                    End Function)
+    End Sub
+End Module
