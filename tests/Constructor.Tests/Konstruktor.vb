@@ -39,11 +39,17 @@ End Module
 
 ''' <summary>Answers the modal dialogs that the constructor opens, as a person would.</summary>
 Module Dialogi
-    ''' <summary>Does the action while the dialog window it opens is confirmed or cancelled.</summary>
+    ''' <summary>Does the action while the dialog window it opens is confirmed or cancelled with its own button.</summary>
     Sub OtvetitDialogu(act As Action, result As DialogResult)
+        Dim seen As Integer = 0
         SOknom(act, Function(f)
                         If TypeOf f Is runF OrElse Not f.Visible Then Return False
-                        f.DialogResult = result
+                        ' A second, as a person takes: Mono's file dialog hangs when it is answered while
+                        ' it still makes the thumbnails of the pictures in the folder.
+                        seen += 1
+                        If seen < 20 Then Return False
+                        Dim b = TryCast(If(result = DialogResult.OK, f.AcceptButton, f.CancelButton), Button)
+                        If b Is Nothing Then f.DialogResult = result Else b.PerformClick()
                         Return True
                     End Function)
     End Sub

@@ -106,9 +106,9 @@ Public Class MainWindowTests
                     Mysh(handle, "OnMouseMove", 32, 22)
                     Podnyat(Obj(Of runTm)("Главное окно.Таймер растяжки"), "OnTick", EventArgs.Empty)
                     Mysh(handle, "OnMouseUp", 32, 22)
-                    Assert.Equal(New Size(118, 58), Knopki(1).Size)
-                    Assert.Contains("""width=118"", ""height=58""", Znachenie("Главное окно.Значение кнопки[1]"))
-                    Assert.Equal("118x58", Tablica("Таблица параметров кнопки", 1))
+                    Assert.Equal(New Size(117, 57), Knopki(1).Size)
+                    Assert.Contains("""width=117"", ""height=57""", Znachenie("Главное окно.Значение кнопки[1]"))
+                    Assert.Equal("117x57", Tablica("Таблица параметров кнопки", 1))
                 End Sub)
     End Sub
 

@@ -83,8 +83,8 @@ Public Class SettingsTests
 
     <Fact>
     Public Sub PictureBackgroundIsShownAndSavedByItsName()
-        Dim pic = Risunok("fon.png", 40)
         VDomene(Sub()
+                    Dim pic = Risunok("fon.png", 40)
                     Start.Prepare()
                     Klik("Главное окно.МенюНастройкиОкна")
                     Pole("Тип фона").Selectedindex = 1
@@ -101,10 +101,10 @@ Public Class SettingsTests
 
     <Fact>
     Public Sub SlidesWithTheirIntervalAreSavedAndPreviewed()
-        Dim a = Risunok("a.png", 11)
-        Dim b = Risunok("b.png", 22)
-        Dim c = Risunok("c.png", 33)
         VDomene(Sub()
+                    Dim a = Risunok("a.png", 11)
+                    Dim b = Risunok("b.png", 22)
+                    Dim c = Risunok("c.png", 33)
                     Start.Prepare()
                     Klik("Главное окно.МенюНастройкиОкна")
                     Pole("Тип фона").Selectedindex = 2
@@ -139,8 +139,8 @@ Public Class SettingsTests
 
     <Fact>
     Public Sub MusicAndTextureAreSavedWhenChosen()
-        Dim tex = Risunok("tex.png", 16)
         VDomene(Sub()
+                    Dim tex = Risunok("tex.png", 16)
                     Start.Prepare()
                     Narisovat(100, 50, 190, 90)
                     Klik("Главное окно.МенюНастройкиОкна")
