@@ -141,7 +141,10 @@ Public Class runTl
         ColumnCount = 2
         AllowUserToAddRows = False
         RowHeadersVisible = False
-        ColumnHeadersVisible = False
+        ' Mono draws no text in the first row when the column headers are hidden, so they stay,
+        ' 4 pixels high.
+        ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.DisableResizing
+        ColumnHeadersHeight = 4
         Me.ReadOnly = True
         AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
     End Sub
