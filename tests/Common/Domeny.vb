@@ -30,6 +30,11 @@ Module Domeny
                 Body()
             Catch ex As Exception
                 Throw New Exception(ex.ToString())
+            Finally
+                ' The windows would outlive the domain on the display.
+                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                    f.Dispose()
+                Next
             End Try
         End Sub
     End Class
@@ -110,5 +115,31 @@ Module Domeny
             Threading.Thread.Sleep(50)
         Next
         Return False
+    End Function
+
+    ''' <summary>
+    ''' Starts the program of the test folder as a process of its own, waits for its window of this
+    ''' caption and does the pointer actions of xdotool there (%W is the window); tells whether the
+    ''' program ended within five seconds.
+    ''' </summary>
+    Function ZavershaetsyaVProcesse(exe As String, caption As String, ParamArray actions As String()) As Boolean
+        Dim p = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(Papka, exe) & """") With {.UseShellExecute = False})
+        Try
+            ' Mono names the window with the caption's UTF-8 bytes read as Latin-1 characters.
+            Dim name As String = Text.Encoding.GetEncoding(28591).GetString(Text.Encoding.UTF8.GetBytes(caption))
+            Dim search = Process.Start(New ProcessStartInfo("timeout", "10 xdotool search --sync --onlyvisible --name ""^" & name & "$""") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Dim window As String = search.StandardOutput.ReadLine()
+            search.WaitForExit()
+            For Each a In actions
+                Threading.Thread.Sleep(500)
+                Process.Start("xdotool", a.Replace("%W", window)).WaitForExit()
+            Next
+            Return p.WaitForExit(5000)
+        Finally
+            If Not p.HasExited Then
+                p.Kill()
+                p.WaitForExit()
+            End If
+        End Try
     End Function
 End Module

@@ -196,4 +196,10 @@ Public Class MainWindowTests
                                               End Sub))
                 End Sub)
     End Sub
+
+    <Fact>
+    Public Sub ExitInTheFileMenuEndsTheProgram()
+        Assert.True(ZavershaetsyaVProcesse("App.exe", "Конструктор автозапуска",
+                                           "mousemove --window %W 38 14 click 1", "mousemove --window %W 73 126 click 1"))
+    End Sub
 End Class

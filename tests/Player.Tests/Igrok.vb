@@ -11,9 +11,9 @@ Module Igrok
 
     Function Okno(Optional slidefon As String = "no", Optional fonebutton As String = "no", Optional audio As String = "no",
                   Optional effect As String = "no", Optional fone As String = "", Optional mainwindow As String = "no",
-                  Optional style As String = "no", Optional name As String = "Тестовый диск") As String
+                  Optional style As String = "no") As String
         Return Spisok("640x480", "slidefon=" & slidefon, "fonebutton=" & fonebutton, "audio=" & audio, "color=#336699",
-                      "effect=" & effect, "name=" & name, "fone=" & fone, "mainwindow=" & mainwindow, "style=" & style)
+                      "effect=" & effect, "name=Тестовый диск", "fone=" & fone, "mainwindow=" & mainwindow, "style=" & style)
     End Function
 
     Function Knopka(x As Integer, action As String, Optional close As String = "0") As String
@@ -43,21 +43,4 @@ Module Igrok
         End Using
     End Sub
 
-    ''' <summary>
-    ''' Starts autorun.exe as a program of its own on the display, clicks the point of its window with
-    ''' the pointer and tells whether the program ended within five seconds.
-    ''' </summary>
-    Function KlikVProcesse(x As Integer, y As Integer) As Boolean
-        Dim p = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(Papka, "autorun.exe") & """") With {.UseShellExecute = False})
-        Try
-            Dim search = Process.Start(New ProcessStartInfo("timeout", "10 xdotool search --sync --onlyvisible --name ""^Proba$""") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-            Dim window As String = search.StandardOutput.ReadLine()
-            search.WaitForExit()
-            Threading.Thread.Sleep(500)
-            Process.Start("xdotool", "mousemove --window " & window & " " & x & " " & y & " click 1").WaitForExit()
-            Return p.WaitForExit(5000)
-        Finally
-            If Not p.HasExited Then p.Kill()
-        End Try
-    End Function
 End Module

@@ -181,17 +181,17 @@ Public Class PlayerTests
 
     <Fact>
     Public Sub ExitButtonEndsTheProgram()
-        File.WriteAllText(Path.Combine(Papka, "autorun.dll"), Okno(name:="Proba") & "<razryv>" & Knopka(40, "no") & "/" & Knopka(235, "exit"))
-        Assert.False(KlikVProcesse(100, 415))
-        Assert.True(KlikVProcesse(300, 415))
+        File.WriteAllText(Path.Combine(Papka, "autorun.dll"), Okno() & "<razryv>" & Knopka(40, "no") & "/" & Knopka(235, "exit"))
+        Assert.False(ZavershaetsyaVProcesse("autorun.exe", "Тестовый диск", "mousemove --window %W 100 415 click 1"))
+        Assert.True(ZavershaetsyaVProcesse("autorun.exe", "Тестовый диск", "mousemove --window %W 300 415 click 1"))
     End Sub
 
     <Fact>
     Public Sub CloseFlagEndsTheProgramAfterTheAction()
         File.Delete(Log)
         Environment.SetEnvironmentVariable("STUB_LOG", Log)
-        File.WriteAllText(Path.Combine(Papka, "autorun.dll"), Okno(name:="Proba") & "<razryv>" & Knopka(40, "go'www.example.com", close:="1"))
-        Assert.True(KlikVProcesse(100, 415))
+        File.WriteAllText(Path.Combine(Papka, "autorun.dll"), Okno() & "<razryv>" & Knopka(40, "go'www.example.com", close:="1"))
+        Assert.True(ZavershaetsyaVProcesse("autorun.exe", "Тестовый диск", "mousemove --window %W 100 415 click 1"))
         Assert.True(ZhdatStroku(Log, "explorer http://www.example.com"))
     End Sub
 
