@@ -43,4 +43,15 @@ Module Igrok
         End Using
     End Sub
 
+
+    ''' <summary>
+    ''' Sets HKEY_CURRENT_USER\Software\AutorunTest\Path and writes it out at once, so that the
+    ''' player's domain reads the new value.
+    ''' </summary>
+    Sub Reestr(value As String)
+        Using k = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\AutorunTest")
+            k.SetValue("Path", value)
+            k.Flush()
+        End Using
+    End Sub
 End Module

@@ -116,7 +116,7 @@ Public Class PlayerTests
     Public Sub RegistryButtonIsEnabledOnlyWhileItsProgramExists()
         Dim program As String = Path.Combine(Papka, "installed.sh")
         File.Delete(program)
-        Microsoft.Win32.Registry.SetValue("HKEY_CURRENT_USER\Software\AutorunTest", "Path", program)
+        Reestr(program)
         VDomene(Sub()
                     Zapustit(Okno(), Knopka(40, "regedit'HKEY_CURRENT_USER\Software\AutorunTest\Path"),
                              Knopka(235, "regedit'HKEY_CURRENT_USER\Software\AutorunTest\Missing"))
@@ -171,7 +171,7 @@ Public Class PlayerTests
         File.Delete(marker)
         File.WriteAllText(program, "#!/bin/sh" & vbLf & "echo ran > """ & marker & """" & vbLf)
         Process.Start("chmod", "+x """ & program & """").WaitForExit()
-        Microsoft.Win32.Registry.SetValue("HKEY_CURRENT_USER\Software\AutorunTest", "Path", program)
+        Reestr(program)
         VDomene(Sub()
                     Zapustit(Okno(), Knopka(40, "regedit'HKEY_CURRENT_USER\Software\AutorunTest\Path"))
                     Knopki(1).PerformClick()
