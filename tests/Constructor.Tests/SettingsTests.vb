@@ -141,6 +141,7 @@ Public Class SettingsTests
     Public Sub MusicAndTextureAreSavedWhenChosen()
         VDomene(Sub()
                     Dim tex = Risunok("tex.png", 16)
+                    File.WriteAllText(Path.Combine(Papka, "t.mp3"), "music")
                     Start.Prepare()
                     Narisovat(100, 50, 190, 90)
                     Klik("Главное окно.МенюНастройкиОкна")
