@@ -90,6 +90,7 @@ Public Class CompileTests
         Directory.CreateDirectory(Folder)
         VDomene(Sub()
                     Start.Prepare()
+                    Assert.Equal(Papka.TrimEnd("/"c).Replace("/", "\") & "\\Compil\\compil.dll", CStr(RunProj.GetObjFromUniqName("Распаковка.Надпись7").Props.Text))
                     Skompilirovat(DialogResult.OK)
                     Assert.Equal(Folder.Replace("/", "\").TrimEnd("\"c), CStr(RunProj.GetObjFromUniqName("Распаковка.Надпись6").Props.Text))
                     Assert.Equal("r", CStr(RunProj.GetObjFromUniqName("Распаковка.Надпись5").Props.Text))
