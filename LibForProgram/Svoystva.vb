@@ -310,24 +310,31 @@ Public Class SvoystvaKartinki
     End Property
 End Class
 
-''' <summary>Props of a list. Positions count from 0; the whole list is one list string.</summary>
-Public Class SvoystvaSpiska
+''' <summary>
+''' Props shared by a list and a drop-down list: the items as one list string or one by one,
+''' counted from 0, and the selection.
+''' </summary>
+Public Class SvoystvaNabora
     Inherits SvoystvaElementa
-    Private ReadOnly L As ListBox
+    Private ReadOnly L As ListControl
+    Protected ReadOnly Spisok As IList
 
-    Public Sub New(l As ListBox, d As Opisanie)
+    Public Sub New(l As ListControl, items As IList, d As Opisanie)
         MyBase.New(l, d)
         Me.L = l
+        Spisok = items
     End Sub
 
     ''' <summary>Every item in double quotes, joined by ", "; setting replaces the list.</summary>
     Public Property Items As Object
         Get
-            Return SobratSpisok(L.Items.Cast(Of Object).Select(Function(i) CStr(i)))
+            Return SobratSpisok(Spisok.Cast(Of Object).Select(Function(i) CStr(i)))
         End Get
         Set(v As Object)
-            L.Items.Clear()
-            L.Items.AddRange(RazobratSpisok(VText(v)).ToArray())
+            Spisok.Clear()
+            For Each i In RazobratSpisok(VText(v))
+                Spisok.Add(i)
+            Next
         End Set
     End Property
 
@@ -335,34 +342,18 @@ Public Class SvoystvaSpiska
     Public Property Itemsitem(i As Object) As Object
         Get
             Dim n As Integer = ToInt(i)
-            If n >= 0 AndAlso n < L.Items.Count Then Return CStr(L.Items(n))
+            If n >= 0 AndAlso n < Spisok.Count Then Return CStr(Spisok(n))
             Return ""
         End Get
         Set(v As Object)
             Dim n As Integer = ToInt(i)
-            If n >= 0 AndAlso n < L.Items.Count Then
-                L.Items(n) = VText(v)
-            ElseIf n = L.Items.Count Then
-                L.Items.Add(VText(v))
+            If n >= 0 AndAlso n < Spisok.Count Then
+                Spisok(n) = VText(v)
+            ElseIf n = Spisok.Count Then
+                Spisok.Add(VText(v))
             End If
         End Set
     End Property
-
-    Public ReadOnly Property Itemscount As Integer
-        Get
-            Return L.Items.Count
-        End Get
-    End Property
-
-    Public Sub Itemsadd(t As Object)
-        L.Items.Add(VText(t))
-    End Sub
-
-    ''' <summary>Removes the first item with this text, if there is one.</summary>
-    Public Sub Itemsremove(t As Object)
-        Dim n As Integer = L.Items.IndexOf(VText(t))
-        If n >= 0 Then L.Items.RemoveAt(n)
-    End Sub
 
     ''' <summary>-1 with no selection; a position outside the list changes nothing.</summary>
     Public Property Selectedindex As Object
@@ -371,69 +362,59 @@ Public Class SvoystvaSpiska
         End Get
         Set(v As Object)
             Dim n As Integer = ToInt(v)
-            If n >= -1 AndAlso n < L.Items.Count Then L.SelectedIndex = n
+            If n >= -1 AndAlso n < Spisok.Count Then L.SelectedIndex = n
         End Set
     End Property
 
     Public ReadOnly Property Selecteditem As Object
         Get
             If L.SelectedIndex < 0 Then Return ""
-            Return CStr(L.SelectedItem)
+            Return CStr(Spisok(L.SelectedIndex))
         End Get
     End Property
 End Class
 
-''' <summary>Props of a drop-down list.</summary>
-Public Class SvoystvaVybora
-    Inherits SvoystvaElementa
-    Private ReadOnly V As ComboBox
+''' <summary>Props of a list.</summary>
+Public Class SvoystvaSpiska
+    Inherits SvoystvaNabora
 
-    Public Sub New(v As ComboBox, d As Opisanie)
-        MyBase.New(v, d)
-        Me.V = v
+    Public Sub New(l As ListBox, d As Opisanie)
+        MyBase.New(l, l.Items, d)
     End Sub
 
-    ''' <summary>Design: the items, as a list string.</summary>
-    Public WriteOnly Property Items As Object
-        Set(t As Object)
-            V.Items.Clear()
-            V.Items.AddRange(RazobratSpisok(VText(t)).ToArray())
-        End Set
-    End Property
-
-    Public ReadOnly Property Itemsitem(i As Object) As Object
+    Public ReadOnly Property Itemscount As Integer
         Get
-            Dim n As Integer = ToInt(i)
-            If n >= 0 AndAlso n < V.Items.Count Then Return CStr(V.Items(n))
-            Return ""
+            Return Spisok.Count
         End Get
     End Property
 
-    Public Property Selectedindex As Object
-        Get
-            Return V.SelectedIndex
-        End Get
-        Set(t As Object)
-            Dim n As Integer = ToInt(t)
-            If n >= -1 AndAlso n < V.Items.Count Then V.SelectedIndex = n
-        End Set
-    End Property
+    Public Sub Itemsadd(t As Object)
+        Spisok.Add(VText(t))
+    End Sub
 
-    Public ReadOnly Property Selecteditem As Object
-        Get
-            If V.SelectedIndex < 0 Then Return ""
-            Return CStr(V.SelectedItem)
-        End Get
-    End Property
+    ''' <summary>Removes the first item with this text, if there is one.</summary>
+    Public Sub Itemsremove(t As Object)
+        Dim n As Integer = Spisok.IndexOf(VText(t))
+        If n >= 0 Then Spisok.RemoveAt(n)
+    End Sub
+End Class
+
+''' <summary>Props of a drop-down list.</summary>
+Public Class SvoystvaVybora
+    Inherits SvoystvaNabora
+
+    Public Sub New(v As ComboBox, d As Opisanie)
+        MyBase.New(v, v.Items, d)
+    End Sub
 
     ''' <summary>Setting the text selects the item of that text, in any letter case.</summary>
     Public Overrides Property Text As Object
         Get
-            Return V.Text
+            Return C.Text
         End Get
         Set(t As Object)
-            For n As Integer = 0 To V.Items.Count - 1
-                If String.Equals(CStr(V.Items(n)), VText(t), StringComparison.OrdinalIgnoreCase) Then V.SelectedIndex = n
+            For n As Integer = 0 To Spisok.Count - 1
+                If String.Equals(CStr(Spisok(n)), VText(t), StringComparison.OrdinalIgnoreCase) Then Selectedindex = n
             Next
         End Set
     End Property
