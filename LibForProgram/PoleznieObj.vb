@@ -1,5 +1,4 @@
 Imports Microsoft.Win32
-Imports System.Text
 
 ''' <summary>
 ''' A helper object of the window "_Полезные объекты", such as "_Текст" or "_Файлы и папки". Its
@@ -60,15 +59,15 @@ Public Class PoleznieFunkcii
         Return VText(text).Replace(VText(old), VText([new]))
     End Function
 
-    ''' <summary>The whole text of a file, "" if there is none. "по умолчанию" is the system's encoding.</summary>
+    ''' <summary>The whole text of a file, "" if there is none, in the system's encoding ("по умолчанию").</summary>
     Public Function Openfile(p As Object, encoding As Object) As String
         Dim f As String = OSPath(VText(p))
         If Not File.Exists(f) Then Return ""
-        Return File.ReadAllText(f, Kodirovka(encoding))
+        Return File.ReadAllText(f, System.Text.Encoding.Default)
     End Function
 
     Public Sub Saveinfile(p As Object, text As Object, encoding As Object)
-        File.WriteAllText(OSPath(VText(p)), VText(text), Kodirovka(encoding))
+        File.WriteAllText(OSPath(VText(p)), VText(text), System.Text.Encoding.Default)
     End Sub
 
     ''' <summary>The folder that holds the path, without a trailing separator.</summary>
@@ -111,10 +110,6 @@ Public Class PoleznieFunkcii
         Dim i As MessageBoxIcon = If(LCase(Trim(VText(icon))) = "информационное", MessageBoxIcon.Information, MessageBoxIcon.None)
         MessageBox.Show(VText(text), VText(caption), MessageBoxButtons.OK, i)
     End Sub
-
-    Private Function Kodirovka(e As Object) As Encoding
-        Return Encoding.Default
-    End Function
 
     Private Function ZnachenieReestra(p As String) As Object
         Dim n As Integer = p.LastIndexOf("\"c)

@@ -507,9 +507,10 @@ Public Class SvoystvaTablicy
             Return VText(G.Rows(r).Cells(k).Value)
         End Get
         Set(v As Object)
-            Dim k As Integer = ToInt(col)
+            Dim k As Integer = ToInt(col), one As Integer = ToInt(row)
+            Dim all As Boolean = LCase(Trim(VText(row))) = "все"
             For r As Integer = 0 To G.Rows.Count - 1
-                If r = ToInt(row) OrElse LCase(Trim(VText(row))) = "все" Then G.Rows(r).Cells(k).Value = VText(v)
+                If all OrElse r = one Then G.Rows(r).Cells(k).Value = VText(v)
             Next
         End Set
     End Property
