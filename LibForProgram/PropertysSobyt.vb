@@ -31,8 +31,12 @@ Public Class PropertysSobyt
         Me.Imya = Imya
         Dim m = TryCast(e, MouseEventArgs)
         If m IsNot Nothing Then
-            ParamyUp(MyZnak & "МЫШЬ X") = m.X
-            ParamyUp(MyZnak & "МЫШЬ Y") = m.Y
+            ' Mono measures the moves that a control holding the mouse gets once it is hidden on the
+            ' window under the pointer; the pointer's place on the screen measures them on the control.
+            Dim c = TryCast(MyObj.obj, Control)
+            Dim p = If(c IsNot Nothing AndAlso c.Capture AndAlso Not c.Visible, c.PointToClient(Control.MousePosition), m.Location)
+            ParamyUp(MyZnak & "МЫШЬ X") = p.X
+            ParamyUp(MyZnak & "МЫШЬ Y") = p.Y
         End If
         RunProj.Sobytiya.Add(Me)
     End Sub

@@ -40,6 +40,11 @@ Public Class runB
     Inherits Button
     Public ReadOnly MyObj As New Opisanie(Me)
     Public ReadOnly Props As Object = New SvoystvaKnopki(Me, MyObj)
+
+    ''' <summary>Mono lets the pointer enter a button while another control holds the mouse; Windows does not.</summary>
+    Protected Overrides Sub OnMouseEnter(e As EventArgs)
+        If MouseButtons = MouseButtons.None Then MyBase.OnMouseEnter(e)
+    End Sub
 End Class
 
 ''' <summary>A label; it keeps its size to its text.</summary>

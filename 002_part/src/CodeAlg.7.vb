@@ -393,8 +393,8 @@ peremens.RunProj.GetObjFromUniqName("Главное окно.Растяжка к
 peremens.RunProj.GetObjFromUniqName("Главное окно.Растяжка кнопки").Props.Y = peremens.ToDouble(peremens.RunProj.GetObjFromUniqName("Главное окно.Кнопки[" & Sobyt.MyObj.obj.Props.Index & "]").Props.Y) - peremens.ToDouble("1")
 peremens.RunProj.GetObjFromUniqName("Главное окно.Растяжка кнопки").Props.Width = peremens.ToDouble(peremens.RunProj.GetObjFromUniqName("Главное окно.Кнопки[" & Sobyt.MyObj.obj.Props.Index & "]").Props.Width) + peremens.ToDouble("2")
 peremens.RunProj.GetObjFromUniqName("Главное окно.Растяжка кнопки").Props.Height = peremens.ToDouble(peremens.RunProj.GetObjFromUniqName("Главное окно.Кнопки[" & Sobyt.MyObj.obj.Props.Index & "]").Props.Height) + peremens.ToDouble("2")
-peremens.RunProj.GetObjFromUniqName("Главное окно.Справа снизу").Props.X = peremens.ToDouble(peremens.RunProj.GetObjFromUniqName("Главное окно.Растяжка кнопки").Props.X) + peremens.ToDouble(peremens.RunProj.GetObjFromUniqName("Главное окно.Растяжка кнопки").Props.Width) - peremens.ToDouble("1")
-peremens.RunProj.GetObjFromUniqName("Главное окно.Справа снизу").Props.Y = peremens.ToDouble(peremens.RunProj.GetObjFromUniqName("Главное окно.Растяжка кнопки").Props.Y) + peremens.ToDouble(peremens.RunProj.GetObjFromUniqName("Главное окно.Растяжка кнопки").Props.Height) - peremens.ToDouble("1")
+peremens.RunProj.GetObjFromUniqName("Главное окно.Справа снизу").Props.X = peremens.ToDouble(peremens.RunProj.GetObjFromUniqName("Главное окно.Растяжка кнопки").Props.X) + peremens.ToDouble(peremens.RunProj.GetObjFromUniqName("Главное окно.Растяжка кнопки").Props.Width)
+peremens.RunProj.GetObjFromUniqName("Главное окно.Справа снизу").Props.Y = peremens.ToDouble(peremens.RunProj.GetObjFromUniqName("Главное окно.Растяжка кнопки").Props.Y) + peremens.ToDouble(peremens.RunProj.GetObjFromUniqName("Главное окно.Растяжка кнопки").Props.Height)
 peremens.RunProj.GetObjFromUniqName("Главное окно.Растяжка кнопки").Props.Visible = "Да"
 peremens.RunProj.GetObjFromUniqName("Главное окно.Справа снизу").Props.Visible = "Да"
 peremens.RunProj.GetObjFromUniqName("Главное окно.Ширина и Высота").Props.Visible = "Нет"

@@ -22,6 +22,20 @@ Module Konstruktor
         Mysh(Knopki(n), "OnMouseUp", 3, 3)
     End Sub
 
+    ''' <summary>
+    ''' Moves and presses the real pointer with xdotool while the program takes its messages, so that
+    ''' the window system delivers them.
+    ''' </summary>
+    Sub Ukazatel(actions As String)
+        Dim p = Process.Start("xdotool", actions)
+        ' The events that xdotool leaves are taken for half a second after it ends.
+        Dim till = Date.MaxValue
+        Do
+            Application.DoEvents()
+            If p.HasExited AndAlso till = Date.MaxValue Then till = Date.Now.AddSeconds(0.5)
+        Loop While Date.Now < till
+    End Sub
+
     ''' <summary>Clicks a menu item, button or label of the constructor by its unique name.</summary>
     Sub Klik(name As String)
         Dim o As Object = RunProj.GetObjFromUniqName(name)

@@ -64,7 +64,7 @@ Public Class MainWindowTests
                     Assert.Equal("2", Znachenie("Главное окно.Номер кнопки"))
                     Assert.Equal(New Rectangle(100, 150, 90, 40), Obj(Of runP)("Главное окно.Растяжка кнопки").Bounds)
                     Assert.True(Obj(Of runP)("Главное окно.Растяжка кнопки").Visible)
-                    Assert.Equal(New Point(189, 189), Obj(Of runPb)("Главное окно.Справа снизу").Location)
+                    Assert.Equal(New Point(190, 190), Obj(Of runPb)("Главное окно.Справа снизу").Location)
                     Assert.True(Obj(Of runPb)("Главное окно.Справа снизу").Visible)
                     Assert.Equal("101-151", Tablica("Таблица параметров кнопки", 0))
                     Assert.Equal("88x38", Tablica("Таблица параметров кнопки", 1))
@@ -98,17 +98,27 @@ Public Class MainWindowTests
     <Fact>
     Public Sub DraggingTheHandleResizesTheSelectedButton()
         VDomene(Sub()
-                    Start.Prepare()
-                    Narisovat(100, 50, 190, 90)
-                    Vybrat(1)
-                    Dim handle = Obj(Of runPb)("Главное окно.Справа снизу")
-                    Mysh(handle, "OnMouseDown", 2, 2)
-                    Mysh(handle, "OnMouseMove", 32, 22)
-                    Podnyat(Obj(Of runTm)("Главное окно.Таймер растяжки"), "OnTick", EventArgs.Empty)
-                    Mysh(handle, "OnMouseUp", 32, 22)
-                    Assert.Equal(New Size(117, 57), Knopki(1).Size)
-                    Assert.Contains("""width=117"", ""height=57""", Znachenie("Главное окно.Значение кнопки[1]"))
-                    Assert.Equal("117x57", Tablica("Таблица параметров кнопки", 1))
+                    Dim size As Size, table As String = "", value As String = ""
+                    Assert.True(Zavershaetsya(AddressOf Start.Main,
+                                              Sub()
+                                                  Narisovat(100, 50, 190, 90)
+                                                  Vybrat(1)
+                                                  Dim handle = Obj(Of runPb)("Главное окно.Справа снизу")
+                                                  Dim p = handle.PointToScreen(New Point(2, 2))
+                                                  Ukazatel($"mousemove {p.X} {p.Y} mousedown 1 sleep 0.3 mousemove {p.X + 30} {p.Y + 20} sleep 0.3 mouseup 1")
+                                                  size = Knopki(1).Size
+                                                  table = Tablica("Таблица параметров кнопки", 1)
+                                                  value = Znachenie("Главное окно.Значение кнопки[1]")
+                                                  ' Released over the button, near its left and top edges.
+                                                  p = handle.PointToScreen(New Point(2, 2))
+                                                  Dim q = Knopki(1).PointToScreen(New Point(5, 5))
+                                                  Ukazatel($"mousemove {p.X} {p.Y} mousedown 1 sleep 0.3 mousemove {q.X} {q.Y} sleep 0.3 mouseup 1")
+                                                  Obj(Of runF)("Главное окно.Главное окно").Close()
+                                              End Sub))
+                    Assert.Equal(New Size(118, 58), size)
+                    Assert.Contains("""width=118"", ""height=58""", value)
+                    Assert.Equal("118x58", table)
+                    Assert.Equal(New Size(20, 20), Obj(Of runP)("Главное окно.Растяжка кнопки").Size)
                 End Sub)
     End Sub
 
