@@ -607,8 +607,14 @@ Friend Module Slova
 
     ''' <summary>Starts a program, or opens a document, folder or address, without waiting.</summary>
     Friend Sub Zapustit(target As String, args As String)
+        Dim p As String = OSPath(target)
         Try
-            Process.Start(New ProcessStartInfo(OSPath(target), args) With {.UseShellExecute = True})
+            Try
+                Process.Start(New ProcessStartInfo(p, args) With {.UseShellExecute = True})
+            Catch ex As ComponentModel.Win32Exception When File.Exists(p) OrElse Directory.Exists(p)
+                ' Mono starts only programs: a document or a folder goes to the system's opener.
+                Process.Start(New ProcessStartInfo("xdg-open", """" & p & """") With {.UseShellExecute = False})
+            End Try
         Catch ex As Exception
         End Try
     End Sub

@@ -146,11 +146,16 @@ Public Class PlayerTests
         File.Delete(marker)
         File.WriteAllText(Path.Combine(Papka, "setup.sh"), "#!/bin/sh" & vbLf & "echo opened > """ & marker & """" & vbLf)
         Process.Start("chmod", "+x """ & Path.Combine(Papka, "setup.sh") & """").WaitForExit()
+        File.WriteAllText(Path.Combine(Papka, "readme.txt"), "")
+        File.Delete(Log)
+        Environment.SetEnvironmentVariable("STUB_LOG", Log)
         VDomene(Sub()
-                    Zapustit(Okno(), Knopka(40, "open'\setup.sh"))
+                    Zapustit(Okno(), Knopka(40, "open'\setup.sh"), Knopka(235, "open'\readme.txt"))
                     Knopki(1).PerformClick()
+                    Knopki(2).PerformClick()
                 End Sub)
         Assert.True(ZhdatStroku(marker, "opened"))
+        Assert.True(ZhdatStroku(Log, "xdg-open " & Path.Combine(Papka, "readme.txt")))
     End Sub
 
     <Fact>
