@@ -68,16 +68,16 @@ Partial Module CodeAlg
          ToDouble(RunProj.GetObjFromUniqName("Главное окно.Растяжка кнопки").Props.Width) - ToDouble("2") & "," & _
          "height=" & _
          ToDouble(RunProj.GetObjFromUniqName("Главное окно.Растяжка кнопки").Props.Height) - ToDouble("2") & "," & _
-         "text=" & _
-         RunProj.GetObjFromUniqName("Редактор кнопок.Тестовая кнопка").Props.Text & "," & _
+         """text=" & _
+         RunProj.GetObjFromUniqName("Редактор кнопок.Тестовая кнопка").Props.Text & """," & _
          "text_style=" & _
          RunProj.GetObjFromUniqName("Редактор кнопок.Тестовая кнопка").Props.Fontfamily & "," & _
          "text_color=" & _
          RunProj.GetObjFromUniqName("Редактор кнопок.Тестовая кнопка").Props.Forecolor & "," & _
          "text_size=" & _
          RunProj.GetObjFromUniqName("Редактор кнопок.Тестовая кнопка").Props.Fontsize & "," & _
-         "open_options=" & _
-         RunProj.GetObjFromUniqName("Редактор кнопок.Алгоритм действия").Props.Value & "," & _
+         """open_options=" & _
+         RunProj.GetObjFromUniqName("Редактор кнопок.Алгоритм действия").Props.Value & """," & _
          "cursor=" & _
          RunProj.GetObjFromUniqName("Редактор кнопок.Тестовая кнопка").Props.Cursor & "," & _
          "ж=" & _

@@ -47,7 +47,7 @@ Public Class CompileTests
         Izmenit(2, "Registry", 0, "", "", "Нет")
         RunProj.GetObjFromUniqName("Редактор кнопок.Использование реестра").Props.Checked = "Нет"
         Izmenit(3, "Site", 1, "Адрес", "www.example.com", "Да")
-        Izmenit(4, "Message", 2, "Заголовок сообщения", "Title", "Нет")
+        Izmenit(4, "Message, info", 2, "Заголовок сообщения", "Title, 1", "Нет")
         Izmenit(5, "Exit", 3, "", "", "Нет")
         Izmenit(6, "Nothing", 4, "", "", "Нет")
         Izmenit(3, "Site", 1, "Адрес", "www.example.com", "Да")
@@ -114,14 +114,14 @@ Public Class CompileTests
                     Assert.Equal(New Size(600, 400), okno.ClientSize)
                     Assert.Equal(40, Obj(Of runPb)("Главное окно.Фоновый рисунок").Image.Width)
                     Dim texts = Enumerable.Range(1, 6).Select(Function(i) Obj(Of runB)("Главное окно.Кнопки[" & i & "]")).ToArray()
-                    Assert.Equal({"File", "Registry", "Site", "Message", "Exit", "Nothing"}, texts.Select(Function(b) b.Text))
+                    Assert.Equal({"File", "Registry", "Site", "Message, info", "Exit", "Nothing"}, texts.Select(Function(b) b.Text))
                     Assert.Equal(New Rectangle(471, 341, 78, 38), texts(5).Bounds)
                     Assert.Equal(40, texts(0).BackgroundImage.Width)
                     Dim close As Object = RunProj.GetObjFromUniqName("Главное окно.Закрытие после запуска у кнопок").Props
                     Assert.Equal({"0", "0", "1", "0", "0", "1"}, Enumerable.Range(1, 6).Select(Function(i) CStr(close.Itemsitem(i))))
                     Assert.Equal("exit", RunProj.GetObjFromUniqName("Главное окно.Атрибуты кнопок").Props.Itemsitem(5))
                     Dim seen = Soobshenie(AddressOf texts(3).PerformClick)
-                    Assert.Equal("Title", seen(0))
+                    Assert.Equal("Title, 1", seen(0))
                 End Sub)
     End Sub
 End Class

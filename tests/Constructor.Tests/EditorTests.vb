@@ -96,7 +96,7 @@ Public Class EditorTests
     Public Sub SaveStoresTheButtonInThePlayersOrder()
         VDomene(Sub()
                     OtkrytRedaktor()
-                    Pole("Текст кнопки").Text = "Сайт"
+                    Pole("Текст кнопки").Text = "Сайт, диск"
                     Pole("Ширина").Text = "150"
                     Pole("Высота").Text = "40"
                     Pole("Список действий").Selectedindex = 1
@@ -105,20 +105,20 @@ Public Class EditorTests
                     Klik("Редактор кнопок.Сохранить изменения в кнопке")
                     Assert.False(Obj(Of runF)("Редактор кнопок.Редактор кнопок").Visible)
                     Assert.Equal(New Size(150, 40), Knopki(1).Size)
-                    Assert.Equal("Сайт", Knopki(1).Text)
+                    Assert.Equal("Сайт, диск", Knopki(1).Text)
                     Dim list As New runL
                     list.Props.Items = Znachenie("Главное окно.Значение кнопки[1]")
-                    Assert.Equal({"position=101-51", "width=150", "height=40", "text=Сайт"},
+                    Assert.Equal({"position=101-51", "width=150", "height=40", "text=Сайт, диск"},
                                  Enumerable.Range(0, 4).Select(Function(i) CStr(list.Props.Itemsitem(i))))
                     Assert.Equal("open_options=go'www.example.com", list.Props.Itemsitem(7))
                     Assert.Equal("close_after_start=1", list.Props.Itemsitem(10))
                     Vybrat(1)
                     Klik("Главное окно.Надпись4")
                     Pole("Список действий").Selectedindex = 2
-                    Pole("Заголовок сообщения").Text = "О диске"
+                    Pole("Заголовок сообщения").Text = "О диске, 1"
                     Pole("Текст сообщения").Text = "Версия 1"
                     Klik("Редактор кнопок.Сохранить изменения в кнопке")
-                    Assert.Contains("""open_options=msg'О диске-Версия 1""", Znachenie("Главное окно.Значение кнопки[1]"))
+                    Assert.Contains("""open_options=msg'О диске, 1-Версия 1""", Znachenie("Главное окно.Значение кнопки[1]"))
                 End Sub)
     End Sub
 

@@ -19,6 +19,7 @@ Public Class MainWindowTests
     Public Sub DrawingAFrameCreatesTheNextButtonWithThePreviewsLook()
         VDomene(Sub()
                     Start.Prepare()
+                    Obj(Of runB)("Редактор кнопок.Тестовая кнопка").Text = "Кнопка, 1"
                     Dim fon = Obj(Of runPb)("Главное окно.Фоновый рисунок")
                     Mysh(fon, "OnMouseDown", 100, 50)
                     Mysh(fon, "OnMouseMove", 190, 90)
@@ -29,7 +30,7 @@ Public Class MainWindowTests
                     Dim b = Knopki(1)
                     Assert.True(b.Visible)
                     Assert.Equal(New Rectangle(101, 51, 88, 38), b.Bounds)
-                    Assert.Equal(Obj(Of runB)("Редактор кнопок.Тестовая кнопка").Text, b.Text)
+                    Assert.Equal("Кнопка, 1", b.Text)
                     Assert.StartsWith("""position=101-51"", ""width=88"", ""height=38""", Znachenie("Главное окно.Значение кнопки[1]"))
                     Assert.EndsWith("""open_options=no"", ""cursor=обычный"", ""ж=Нет"", ""close_after_start=0"", """"", Znachenie("Главное окно.Значение кнопки[1]"))
                     Assert.False(Knopki(2).Visible)
