@@ -3,7 +3,7 @@ Partial Module CodeAlg
 
 	Public Sub Главное_окно0Таймер_слайдов0_Tick(sender As Object, e As EventArgs) Handles Главное_окно0Таймер_слайдов0.Tick
 		If peremens.RunProj.isINITIALIZATED Then Exit Sub
-		Dim obsh As New PropertysSobyt(Главное_окно0Таймер_слайдов0.MyObj, e, Nothing, "Тикнул")
+		Dim Sobyt As New PropertysSobyt(Главное_окно0Таймер_слайдов0.MyObj, e, Nothing, "Тикнул")
 
 
 		' When the slide number equals the count of "<!>"-separated parts in window value 7, the
@@ -19,13 +19,13 @@ Partial Module CodeAlg
 		End If
 
 
-		obsh.Zavershit()
+		Sobyt.Zavershit()
 	End Sub
 
 
 	Public Sub Главное_окно0Таймер_прозрачности0_Tick(sender As Object, e As EventArgs) Handles Главное_окно0Таймер_прозрачности0.Tick
 		If peremens.RunProj.isINITIALIZATED Then Exit Sub
-		Dim obsh As New PropertysSobyt(Главное_окно0Таймер_прозрачности0.MyObj, e, Nothing, "Тикнул")
+		Dim Sobyt As New PropertysSobyt(Главное_окно0Таймер_прозрачности0.MyObj, e, Nothing, "Тикнул")
 
 
 		' The test runs before adding 8, so opacity can go past 100: from 96 it becomes 104, and
@@ -37,6 +37,6 @@ Partial Module CodeAlg
 		End If
 
 
-		obsh.Zavershit()
+		Sobyt.Zavershit()
 	End Sub
 End Module

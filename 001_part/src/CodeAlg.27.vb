@@ -7,7 +7,7 @@ Partial Module CodeAlg
         ' Ticks do nothing while the project reports it is initializing.
         If peremens.RunProj.isINITIALIZATED = True Then
         Else
-            Dim MyProp As PropertysSobyt = New PropertysSobyt(Главное_окно0Секундомер_реестра0.MyObj, e, Nothing, "Тикнул")
+            Dim Sobyt As PropertysSobyt = New PropertysSobyt(Главное_окно0Секундомер_реестра0.MyObj, e, Nothing, "Тикнул")
 
 
             ' ПодЦикл2 is shared object state that survives between ticks. The loop stops when it
@@ -38,7 +38,7 @@ Partial Module CodeAlg
             End While
             ' Resets the counter so the next tick starts again from 1.
             peremens.RunProj.GetObjFromUniqName("Главное окно.ПодЦикл2").Props.Value = "1"
-            MyProp.Zavershit()
+            Sobyt.Zavershit()
         End If
     End Sub
 

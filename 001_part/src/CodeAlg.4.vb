@@ -13,7 +13,7 @@ Partial Module CodeAlg
     ''' </summary>
     Sub Главное_окно0Главное_окно0_Created(ByVal sender As Object, ByVal e As System.EventArgs) Handles Главное_окно0Главное_окно0.Created
         If RunProj.isINITIALIZATED = True Then Exit Sub
-        Dim Data As New PropertysSobyt(Главное_окно0Главное_окно0.MyObj, e, Nothing, "Создание")
+        Dim Sobyt As New PropertysSobyt(Главное_окно0Главное_окно0.MyObj, e, Nothing, "Создание")
         ' The settings file has two sections separated by "<razryv>". The first is a list of
         ' window settings indexed 0 to 9: size, slideshow, button image, music, background colour,
         ' show mode, caption, picture, topmost flag and border. Most values are read as the text
@@ -137,6 +137,6 @@ Partial Module CodeAlg
             RunProj.GetObjFromUniqName("Главное окно.Главное окно").Props.Visible = "Да"
             RunProj.GetObjFromUniqName("Главное окно.Главное окно").Props.Opacity = 100
         End If
-        Data.Zavershit()
+        Sobyt.Zavershit()
     End Sub
 End Module

@@ -8,12 +8,12 @@ Partial Module CodeAlg
         ' state does not run these commands.
         If RunProj.isINITIALIZATED Then Exit Sub
 		'Диапазон команд обусловленных событием mouseleave формы "Главное окно" для Объекта "Главное_окно0Фоновый_рисунок0"
-        Dim Prop As New PropertysSobyt(Главное_окно0Фоновый_рисунок0.MyObj, e, Nothing, "Отведение курсора")
-		With Prop
+        Dim Sobyt As New PropertysSobyt(Главное_окно0Фоновый_рисунок0.MyObj, e, Nothing, "Отведение курсора")
+		With Sobyt
 			' Leaving the picture blanks the mouse coordinates label.
 			RunProj.GetObjFromUniqName("Главное окно.X И Y мыши").Props.Text = ""
 		End With
-		Prop.Zavershit()
+		Sobyt.Zavershit()
 	End Sub
 	
 	'Диапазон команд обусловленных событием click формы "Главное окно" для Объекта "Главное_окно0МенюФайл_Пункт40"
@@ -21,8 +21,8 @@ Partial Module CodeAlg
 	Sub Главное_окно0МенюФайл_Пункт40_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Главное_окно0МенюФайл_Пункт40.Click
 		
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim Prop As New PropertysSobyt(Главное_окно0МенюФайл_Пункт40.MyObj, e, Nothing, "Клик")
-        With Prop
+        Dim Sobyt As New PropertysSobyt(Главное_окно0МенюФайл_Пункт40.MyObj, e, Nothing, "Клик")
+        With Sobyt
             'Отраб. кнопки вслывающее окно для выбора папки
             RunProj.GetObjFromUniqName("Компиляция.Окно папок").Props.Showdialog()
             ' Wascancel is compared case-insensitively with "Нет", so compilation runs only when
@@ -36,18 +36,18 @@ Partial Module CodeAlg
                 Call Компиляция0Скомпилировать0_Click(Компиляция0Скомпилировать0, Nothing)
             End If
         End With
-        Prop.Zavershit()
+        Sobyt.Zavershit()
 
     End Sub
 	
 	Sub Главное_окно0МенюФайл_Пункт50_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Главное_окно0МенюФайл_Пункт50.Click
 		
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim Prop As New PropertysSobyt(Главное_окно0МенюФайл_Пункт50.MyObj, e, Nothing, "Клик")
-        With Prop
+        Dim Sobyt As New PropertysSobyt(Главное_окно0МенюФайл_Пункт50.MyObj, e, Nothing, "Клик")
+        With Sobyt
             End
         End With
-        Prop.Zavershit()
+        Sobyt.Zavershit()
 
     End Sub
 	
@@ -55,8 +55,8 @@ Partial Module CodeAlg
 		
         If RunProj.isINITIALIZATED Then Exit Sub
 		'Диапазон команд обусловленных событием changedvalue формы "Главное окно" для Объекта "Главное_окно0Номер_кнопки0"
-        Dim Prop As New PropertysSobyt(Главное_окно0Номер_кнопки0.MyObj, e, Nothing, "Изменилось значение")
-		With Prop
+        Dim Sobyt As New PropertysSobyt(Главное_окно0Номер_кнопки0.MyObj, e, Nothing, "Изменилось значение")
+		With Sobyt
 			'Начало. Проверка на возмоность изменения параметров кнопки
 			If returnBoolean(RunProj.GetObjFromUniqName("Главное окно.Номер кнопки").Props.Value <> "") Then
 				' Enabled takes the strings "Да" and "Нет", not Boolean values.
@@ -73,7 +73,7 @@ Partial Module CodeAlg
 			'End Проверка на возмоность изменения параметров кнопки
 			
 		End With
-		Prop.Zavershit()
+		Sobyt.Zavershit()
 	End Sub
 	
 End Module

@@ -2,7 +2,7 @@ Partial Module CodeAlg
     Sub Главное_окно0ПКМ_для_кнопок_Пункт10_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Главное_окно0ПКМ_для_кнопок_Пункт10.Click
         ' Nothing is copied into the editor while RunProj.isINITIALIZATED is true.
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim Соб As New PropertysSobyt(Главное_окно0ПКМ_для_кнопок_Пункт10.MyObj, e, Nothing, "Клик")
+        Dim Sobyt As New PropertysSobyt(Главное_окно0ПКМ_для_кнопок_Пункт10.MyObj, e, Nothing, "Клик")
         ' The editor keeps the selected button's number so that saving writes back to the same
         ' button.
         RunProj.GetObjFromUniqName("Редактор кнопок.Номер кнопки для сохранения").Props.Value = RunProj.GetObjFromUniqName("Главное окно.Номер кнопки").Props.Value
@@ -69,6 +69,6 @@ Partial Module CodeAlg
         End If
         ' The editor is made visible only after every field has been filled.
         RunProj.GetObjFromUniqName("Редактор кнопок.Редактор кнопок").Props.Visible = "Да"
-        Соб.Zavershit()
+        Sobyt.Zavershit()
     End Sub
 End Module

@@ -5,7 +5,7 @@ Partial Module CodeAlg
         ' While RunProj.isINITIALIZATED is true the click is ignored. The exit comes before the
         ' event object is created, so no Zavershit call is needed.
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim __sobytTip As New PropertysSobyt(Главное_окно0Без_промедлений0.MyObj, e, , "Клик")
+        Dim Sobyt As New PropertysSobyt(Главное_окно0Без_промедлений0.MyObj, e, , "Клик")
 
         ' The cursor comes from preset item 8, the same value written to table row 5 below.
         RunProj.GetObjFromUniqName("Главное окно.Кнопки[" & RunProj.GetObjFromUniqName("Главное окно.Номер кнопки").Props.Value & "]").Props.Cursor = _
@@ -29,7 +29,7 @@ RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props
         Else
             RunProj.GetObjFromUniqName("Главное окно.Таблица параметров кнопки").Props.Itemvalue(6, 1) = "нет"
         End If
-        __sobytTip.Zavershit()
+        Sobyt.Zavershit()
     End Sub
 
 End Module

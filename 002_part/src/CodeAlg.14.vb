@@ -4,7 +4,7 @@ Partial Module CodeAlg
     Public Sub Главное_окно0Растяжка_кнопки0_Sizechanged(sender As Object, e As EventArgs) Handles Главное_окно0Растяжка_кнопки0.SizeChanged
         If RunProj.isINITIALIZATED Then Exit Sub ' RunPROJ уже сделал исходное состояние !
 
-        Dim _Sobyt As New PropertysSobyt(Главное_окно0Растяжка_кнопки0.MyObj, e, Nothing, "Изменились размеры")
+        Dim Sobyt As New PropertysSobyt(Главное_окно0Растяжка_кнопки0.MyObj, e, Nothing, "Изменились размеры")
         RunProj.GetObjFromUniqName("Главное окно.Ширина и Высота").Props.Visible = "Да"
         ' The text is width and height, each minus 2. For example, 102 by 32 shows "100;30".
         RunProj.GetObjFromUniqName("Главное окно.Ширина и Высота").Props.Text = ToDouble(RunProj.GetObjFromUniqName("Главное окно.Растяжка кнопки").Props.Width) - ToDouble("2") & ";" & ToDouble(RunProj.GetObjFromUniqName("Главное окно.Растяжка кнопки").Props.Height) - ToDouble("2")
@@ -14,52 +14,52 @@ Partial Module CodeAlg
         ' The label sits 7 px past the bottom edge, in the same way.
         RunProj.GetObjFromUniqName("Главное окно.Ширина и Высота").Props.Y = ToDouble(RunProj.GetObjFromUniqName("Главное окно.Растяжка кнопки").Props.Y) + ToDouble(RunProj.GetObjFromUniqName("Главное окно.Растяжка кнопки").Props.Height) + ToDouble("7")
 
-        _Sobyt.Zavershit()
+        Sobyt.Zavershit()
     End Sub
 
     Public Sub Главное_окно0Изменить_параметры_кнопки0_Click(sender As Object, e As EventArgs) Handles Главное_окно0Изменить_параметры_кнопки0.Click
         If RunProj.isINITIALIZATED Then Exit Sub ' RunPROJ уже сделал исходное состояние !
 
-        Dim _Sobyt As New PropertysSobyt(Главное_окно0Изменить_параметры_кнопки0.MyObj, e, Nothing, "Клик")
+        Dim Sobyt As New PropertysSobyt(Главное_окно0Изменить_параметры_кнопки0.MyObj, e, Nothing, "Клик")
         ' This runs the same handler as "Надпись40", with Nothing as its EventArgs.
         CodeAlg.Главное_окно0ПКМ_для_кнопок_Пункт10_Click(CodeAlg.Главное_окно0ПКМ_для_кнопок_Пункт10, Nothing)
-        _Sobyt.Zavershit()
+        Sobyt.Zavershit()
     End Sub
 
     Public Sub Главное_окно0Удалить_кнопку0_Click(sender As Object, e As EventArgs) Handles Главное_окно0Удалить_кнопку0.Click
         If RunProj.isINITIALIZATED Then Exit Sub ' RunPROJ уже сделал исходное состояние !
 
-        Dim _Sobyt As New PropertysSobyt(Главное_окно0Удалить_кнопку0.MyObj, e, Nothing, "Клик")
+        Dim Sobyt As New PropertysSobyt(Главное_окно0Удалить_кнопку0.MyObj, e, Nothing, "Клик")
         CodeAlg.Главное_окно0ПКМ_для_кнопок_Пункт20_Click(CodeAlg.Главное_окно0ПКМ_для_кнопок_Пункт20, Nothing)
-        _Sobyt.Zavershit()
+        Sobyt.Zavershit()
     End Sub
 
     Public Sub Главное_окно0Надпись40_Click(sender As Object, e As EventArgs) Handles Главное_окно0Надпись40.Click
         If RunProj.isINITIALIZATED Then Exit Sub ' RunPROJ уже сделал исходное состояние !
 
-        Dim _Sobyt As New PropertysSobyt(Главное_окно0Надпись40.MyObj, e, Nothing, "Клик")
+        Dim Sobyt As New PropertysSobyt(Главное_окно0Надпись40.MyObj, e, Nothing, "Клик")
         CodeAlg.Главное_окно0ПКМ_для_кнопок_Пункт10_Click(CodeAlg.Главное_окно0ПКМ_для_кнопок_Пункт10, Nothing)
-        _Sobyt.Zavershit()
+        Sobyt.Zavershit()
     End Sub
 
     Public Sub Главное_окно0Справа_снизу0_Mousedown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Главное_окно0Справа_снизу0.MouseDown
         If RunProj.isINITIALIZATED Then Exit Sub ' RunPROJ уже сделал исходное состояние !
 
-        Dim _Sobyt As New PropertysSobyt(Главное_окно0Справа_снизу0.MyObj, e, Nothing, "Нажатие кнопки мыши")
+        Dim Sobyt As New PropertysSobyt(Главное_окно0Справа_снизу0.MyObj, e, Nothing, "Нажатие кнопки мыши")
         RunProj.GetObjFromUniqName("Главное окно.Перемещение").Props.Value = "Нажата"
         ' The handle stays hidden while dragging and is shown again on MouseUp.
         RunProj.GetObjFromUniqName("Главное окно.Справа снизу").Props.Visible = "Нет"
         ' The press point is saved so MouseMove can work out the offset.
-        RunProj.GetObjFromUniqName("Главное окно.координатаX").Props.Value = _Sobyt.ParamyUp(MyZnak & "МЫШЬ X")
-        RunProj.GetObjFromUniqName("Главное окно.координатаY").Props.Value = _Sobyt.ParamyUp(MyZnak & "МЫШЬ Y")
+        RunProj.GetObjFromUniqName("Главное окно.координатаX").Props.Value = Sobyt.ParamyUp(MyZnak & "МЫШЬ X")
+        RunProj.GetObjFromUniqName("Главное окно.координатаY").Props.Value = Sobyt.ParamyUp(MyZnak & "МЫШЬ Y")
 
-        _Sobyt.Zavershit()
+        Sobyt.Zavershit()
     End Sub
 
     Public Sub Главное_окно0Справа_снизу0_Mousemove(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Главное_окно0Справа_снизу0.MouseMove
         If RunProj.isINITIALIZATED Then Exit Sub ' RunPROJ уже сделал исходное состояние !
 
-        Dim _Sobyt As New PropertysSobyt(Главное_окно0Справа_снизу0.MyObj, e, Nothing, "Движение курсора")
+        Dim Sobyt As New PropertysSobyt(Главное_окно0Справа_снизу0.MyObj, e, Nothing, "Движение курсора")
 
         ' This only acts between MouseDown and MouseUp, since MouseUp clears the flag. UCase makes
         ' the comparison ignore case.
@@ -67,16 +67,16 @@ Partial Module CodeAlg
             RunProj.GetObjFromUniqName("Главное окно.Таймер растяжки").Props.Enabled = "Да"
             ' The offset is measured from the press point saved on MouseDown. That point is not
             ' updated here.
-            RunProj.GetObjFromUniqName("Главное окно.Справа снизу").Props.X = ToDouble(RunProj.GetObjFromUniqName("Главное окно.Справа снизу").Props.X) + (ToDouble(_Sobyt.ParamyUp(MyZnak & "МЫШЬ X")) - ToDouble(RunProj.GetObjFromUniqName("Главное окно.координатаX").Props.Value))
-            RunProj.GetObjFromUniqName("Главное окно.Справа снизу").Props.Y = ToDouble(RunProj.GetObjFromUniqName("Главное окно.Справа снизу").Props.Y) + (ToDouble(_Sobyt.ParamyUp(MyZnak & "МЫШЬ Y")) - ToDouble(RunProj.GetObjFromUniqName("Главное окно.координатаY").Props.Value))
+            RunProj.GetObjFromUniqName("Главное окно.Справа снизу").Props.X = ToDouble(RunProj.GetObjFromUniqName("Главное окно.Справа снизу").Props.X) + (ToDouble(Sobyt.ParamyUp(MyZnak & "МЫШЬ X")) - ToDouble(RunProj.GetObjFromUniqName("Главное окно.координатаX").Props.Value))
+            RunProj.GetObjFromUniqName("Главное окно.Справа снизу").Props.Y = ToDouble(RunProj.GetObjFromUniqName("Главное окно.Справа снизу").Props.Y) + (ToDouble(Sobyt.ParamyUp(MyZnak & "МЫШЬ Y")) - ToDouble(RunProj.GetObjFromUniqName("Главное окно.координатаY").Props.Value))
         End If
-        _Sobyt.Zavershit()
+        Sobyt.Zavershit()
     End Sub
 
     Public Sub Главное_окно0Справа_снизу0_Mouseup(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Главное_окно0Справа_снизу0.MouseUp
         If RunProj.isINITIALIZATED Then Exit Sub ' RunPROJ уже сделал исходное состояние !
 
-        Dim _Sobyt As New PropertysSobyt(Главное_окно0Справа_снизу0.MyObj, e, Nothing, "Отжатие кнопки мыши")
+        Dim Sobyt As New PropertysSobyt(Главное_окно0Справа_снизу0.MyObj, e, Nothing, "Отжатие кнопки мыши")
         ' This stops the timer that MouseMove enabled.
         RunProj.GetObjFromUniqName("Главное окно.Таймер растяжки").Props.Stop()
         RunProj.GetObjFromUniqName("Главное окно.Перемещение").Props.Value = ""
@@ -105,7 +105,7 @@ Partial Module CodeAlg
         RunProj.GetObjFromUniqName("Главное окно.Справа снизу").Props.Visible = "Да"
         ' This hides the label that SizeChanged made visible.
         RunProj.GetObjFromUniqName("Главное окно.Ширина и Высота").Props.Visible = "Нет"
-        _Sobyt.Zavershit()
+        Sobyt.Zavershit()
     End Sub
 
 End Module

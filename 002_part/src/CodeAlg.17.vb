@@ -3,10 +3,10 @@ Imports System.Runtime.InteropServices
 
 Partial Module CodeAlg
     Public Sub Редактор_кнопок0Сохранить_изменения_в_кнопке0_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Редактор_кнопок0Сохранить_изменения_в_кнопке0.Click
-        ' Nothing runs while RunProj.isINITIALIZATED is true, so SoSoby is never created in that
+        ' Nothing runs while RunProj.isINITIALIZATED is true, so Sobyt is never created in that
         ' case.
         If RunProj.isINITIALIZATED Then Return
-        Dim SoSoby As New PropertysSobyt(Редактор_кнопок0Сохранить_изменения_в_кнопке0.MyObj, e, Nothing, "Клик")
+        Dim Sobyt As New PropertysSobyt(Редактор_кнопок0Сохранить_изменения_в_кнопке0.MyObj, e, Nothing, "Клик")
 
         ' The selected index is compared as text, so "0" to "4" pick the action. Any other index
         ' leaves Алгоритм действия as it was, and that earlier value gets saved.
@@ -53,6 +53,6 @@ Partial Module CodeAlg
         RunProj.GetObjFromUniqName("Главное окно.Кнопки[" & RunProj.GetObjFromUniqName("Редактор кнопок.Номер кнопки для сохранения").Props.Value & "]").Props.Fontsize = RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Split(RunProj.GetObjFromUniqName("Главное окно.Предварительный список").Props.Itemsitem("6"), "=", 2)
         RunProj.GetObjFromUniqName("Главное окно.Кнопки[" & RunProj.GetObjFromUniqName("Редактор кнопок.Номер кнопки для сохранения").Props.Value & "]").Props.Cursor = RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Split(RunProj.GetObjFromUniqName("Главное окно.Предварительный список").Props.Itemsitem("8"), "=", 2)
         RunProj.GetObjFromUniqName("Главное окно.Кнопки[" & RunProj.GetObjFromUniqName("Редактор кнопок.Номер кнопки для сохранения").Props.Value & "]").Props.Fontbold = RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Split(RunProj.GetObjFromUniqName("Главное окно.Предварительный список").Props.Itemsitem("9"), "=", 2)
-        SoSoby.Zavershit()
+        Sobyt.Zavershit()
     End Sub
 End Module

@@ -1,14 +1,14 @@
 Partial Module CodeAlg
     Public Sub Редактор_кнопок0Текст_кнопки0_Textchanged(sender As Object, e As System.EventArgs) Handles Редактор_кнопок0Текст_кнопки0.TextChanged
-        ' While RunProj.isINITIALIZATED is true the handler exits before creating MySob, so
+        ' While RunProj.isINITIALIZATED is true the handler exits before creating Sobyt, so
         ' nothing here runs and Zavershit is not needed.
         If RunProj.isINITIALIZATED Then Exit Sub
         'themes!Логика_при_событии
-        Dim MySob As New PropertysSobyt(Редактор_кнопок0Текст_кнопки0.MyObj, e, Nothing, "Изменение текста")
+        Dim Sobyt As New PropertysSobyt(Редактор_кнопок0Текст_кнопки0.MyObj, e, Nothing, "Изменение текста")
         ' The slash pass runs first and the apostrophe pass works on its result, so "a/b'c"
         ' becomes "abc".
-        MySob.MyObj.obj.Props.Text = RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Replaceall(MySob.MyObj.obj.Props.Text, "/", "")
-        MySob.MyObj.obj.Props.Text = RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Replaceall(MySob.MyObj.obj.Props.Text, "'", "")
+        Sobyt.MyObj.obj.Props.Text = RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Replaceall(Sobyt.MyObj.obj.Props.Text, "/", "")
+        Sobyt.MyObj.obj.Props.Text = RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Replaceall(Sobyt.MyObj.obj.Props.Text, "'", "")
 
         ' This copy runs after both passes, so the preview receives the text with the characters
         ' already stripped.
@@ -16,12 +16,12 @@ Partial Module CodeAlg
         'themes!Код_при_событии
 
         'themes!Логика_после_события
-        MySob.Zavershit()
+        Sobyt.Zavershit()
     End Sub
     Public Sub Редактор_кнопок0Высота0_Textchanged(sender As Object, e As System.EventArgs) Handles Редактор_кнопок0Высота0.TextChanged
         If RunProj.isINITIALIZATED Then Exit Sub
         'themes!Логика_при_событии
-        Dim MySob As New PropertysSobyt(Редактор_кнопок0Высота0.MyObj, e, Nothing, "Изменение текста")
+        Dim Sobyt As New PropertysSobyt(Редактор_кнопок0Высота0.MyObj, e, Nothing, "Изменение текста")
 
         ' UCase on both sides makes this a plain empty-text test. Only empty text becomes "0"; any
         ' other text is passed on unchanged.
@@ -33,12 +33,12 @@ Partial Module CodeAlg
         'themes!Код_при_событии
 
         'themes!Логика_после_события
-        MySob.Zavershit()
+        Sobyt.Zavershit()
     End Sub
     Public Sub Редактор_кнопок0Параметры_шрифта_кнопки0_Click(sender As Object, e As System.EventArgs) Handles Редактор_кнопок0Параметры_шрифта_кнопки0.Click
         If RunProj.isINITIALIZATED Then Exit Sub
         'themes!Логика_при_событии
-        Dim MySob As New PropertysSobyt(Редактор_кнопок0Параметры_шрифта_кнопки0.MyObj, e, Nothing, "Клик")
+        Dim Sobyt As New PropertysSobyt(Редактор_кнопок0Параметры_шрифта_кнопки0.MyObj, e, Nothing, "Клик")
 
         RunProj.GetObjFromUniqName("Редактор кнопок.Окно шрифта").Props.Showdialog()
         ' Only a Wascancel value of "Нет" (any letter case) applies the font. Any other value
@@ -51,6 +51,6 @@ Partial Module CodeAlg
         'themes!Код_при_событии
 
         'themes!Логика_после_события
-        MySob.Zavershit()
+        Sobyt.Zavershit()
     End Sub
 End Module

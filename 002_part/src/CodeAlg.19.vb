@@ -5,7 +5,7 @@ Partial Module CodeAlg
         ' While the project initialises, the handler exits before the logger is created, so any
         ' list changes made during loading neither switch panels nor log an event.
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim lg As New PropertysSobyt(Редактор_кнопок0Список_действий0.MyObj, e, Nothing, "Изменение выбранной записи")
+        Dim Sobyt As New PropertysSobyt(Редактор_кнопок0Список_действий0.MyObj, e, Nothing, "Изменение выбранной записи")
         ' The selected text is matched case-insensitively against the item texts at positions 0–4,
         ' not by index. If two items share a text, the earlier branch wins. If nothing matches,
         ' the panels stay as they are but the event is still logged.
@@ -51,6 +51,6 @@ Partial Module CodeAlg
             RunProj.GetObjFromUniqName("Редактор кнопок.ВПВД").Props.Checked = "Нет"
             RunProj.GetObjFromUniqName("Редактор кнопок.ВПВД").Props.Enabled = "Нет"
         End If
-        lg.Zavershit()
+        Sobyt.Zavershit()
     End Sub
 End Module

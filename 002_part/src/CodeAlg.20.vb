@@ -10,7 +10,7 @@ Partial Module CodeAlg
         If RunProj.isINITIALIZATED Then Exit Sub
 
         ' Zavershit is reached only when every step before it runs without an exception.
-        Dim evet As New PropertysSobyt(Редактор_кнопок0Путь_к_файлу_или_папке0.MyObj, e, Nothing, "Изменение текста")
+        Dim Sobyt As New PropertysSobyt(Редактор_кнопок0Путь_к_файлу_или_папке0.MyObj, e, Nothing, "Изменение текста")
 
         ' Slashes are removed first, then apostrophes; for example, "a/b'c" becomes "abc". The two
         ' passes are independent, so their order does not change the result.
@@ -18,37 +18,37 @@ Partial Module CodeAlg
 
         RunProj.GetObjFromUniqName("Редактор кнопок.Путь к файлу или папке").Props.Text = RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Replaceall(RunProj.GetObjFromUniqName("Редактор кнопок.Путь к файлу или папке").Props.Text, "'", "")
 
-        evet.Zavershit()
+        Sobyt.Zavershit()
     End Sub
 
 
     Sub Редактор_кнопок0Адрес0_Textchanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Редактор_кнопок0Адрес0.TextChanged
         If RunProj.isINITIALIZATED Then Exit Sub
 
-        Dim evet As New PropertysSobyt(Редактор_кнопок0Адрес0.MyObj, e, Nothing, "Изменение текста")
-        ' This field's own object is edited through evet rather than looked up by name; the result
+        Dim Sobyt As New PropertysSobyt(Редактор_кнопок0Адрес0.MyObj, e, Nothing, "Изменение текста")
+        ' This field's own object is edited through Sobyt rather than looked up by name; the result
         ' is the same stripping of "/" and "'".
-        evet.MyObj.obj.Props.Text = RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Replaceall(evet.MyObj.obj.Props.Text, "/", "")
-        evet.MyObj.obj.Props.Text = RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Replaceall(evet.MyObj.obj.Props.Text, "'", "")
-        evet.Zavershit()
+        Sobyt.MyObj.obj.Props.Text = RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Replaceall(Sobyt.MyObj.obj.Props.Text, "/", "")
+        Sobyt.MyObj.obj.Props.Text = RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Replaceall(Sobyt.MyObj.obj.Props.Text, "'", "")
+        Sobyt.Zavershit()
     End Sub
 
     Sub Редактор_кнопок0Заголовок_сообщения0_Textchanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Редактор_кнопок0Заголовок_сообщения0.TextChanged
         If RunProj.isINITIALIZATED Then Exit Sub
 
-        Dim evet As New PropertysSobyt(Редактор_кнопок0Заголовок_сообщения0.MyObj, e, Nothing, "Изменение текста")
-        evet.MyObj.obj.Props.Text = RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Replaceall(evet.MyObj.obj.Props.Text, "/", "")
-        evet.MyObj.obj.Props.Text = RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Replaceall(evet.MyObj.obj.Props.Text, "'", "")
-        evet.Zavershit()
+        Dim Sobyt As New PropertysSobyt(Редактор_кнопок0Заголовок_сообщения0.MyObj, e, Nothing, "Изменение текста")
+        Sobyt.MyObj.obj.Props.Text = RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Replaceall(Sobyt.MyObj.obj.Props.Text, "/", "")
+        Sobyt.MyObj.obj.Props.Text = RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Replaceall(Sobyt.MyObj.obj.Props.Text, "'", "")
+        Sobyt.Zavershit()
     End Sub
 
     Sub Редактор_кнопок0Текст_сообщения0_Textchanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Редактор_кнопок0Текст_сообщения0.TextChanged
         If RunProj.isINITIALIZATED Then Exit Sub
 
-        Dim evet As New PropertysSobyt(Редактор_кнопок0Текст_сообщения0.MyObj, e, Nothing, "Изменение текста")
-        evet.MyObj.obj.Props.Text = RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Replaceall(evet.MyObj.obj.Props.Text, "/", "")
-        evet.MyObj.obj.Props.Text = RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Replaceall(evet.MyObj.obj.Props.Text, "'", "")
-        evet.Zavershit()
+        Dim Sobyt As New PropertysSobyt(Редактор_кнопок0Текст_сообщения0.MyObj, e, Nothing, "Изменение текста")
+        Sobyt.MyObj.obj.Props.Text = RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Replaceall(Sobyt.MyObj.obj.Props.Text, "/", "")
+        Sobyt.MyObj.obj.Props.Text = RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Replaceall(Sobyt.MyObj.obj.Props.Text, "'", "")
+        Sobyt.Zavershit()
     End Sub
 
 
@@ -56,7 +56,7 @@ Partial Module CodeAlg
 
         If RunProj.isINITIALIZATED Then Exit Sub
 
-        Dim evet As New PropertysSobyt(Редактор_кнопок0Ширина0.MyObj, e, Nothing, "Изменение текста")
+        Dim Sobyt As New PropertysSobyt(Редактор_кнопок0Ширина0.MyObj, e, Nothing, "Изменение текста")
 
         ' Comparing UCase of both sides with an empty string is only an emptiness test, so an
         ' empty field gives the preview button a width of "0".
@@ -68,6 +68,6 @@ Partial Module CodeAlg
         End If
 
 
-        evet.Zavershit()
+        Sobyt.Zavershit()
     End Sub
 End Module

@@ -7,7 +7,7 @@ Partial Module CodeAlg
 
         ' No settings are written while this flag is True.
         If RunProj.isINITIALIZATED = True Then Exit Sub
-        Dim pSobyt As New PropertysSobyt(Настройки_окна0Сохранить_изменения0.MyObj, e, Nothing, "Клик")
+        Dim Sobyt As New PropertysSobyt(Настройки_окна0Сохранить_изменения0.MyObj, e, Nothing, "Клик")
 
         RunProj.GetObjFromUniqName("Интервал.Интервал").Props.Visible = "Нет"
 
@@ -275,7 +275,7 @@ Partial Module CodeAlg
         RunProj.GetObjFromUniqName("Настройки окна.Настройки окна").Props.Visible = "Нет"
 
 
-        pSobyt.Zavershit()
+        Sobyt.Zavershit()
 
 mm1:
     End Sub

@@ -5,17 +5,17 @@ Partial Module CodeAlg
 		' setup change no other control. The same guard opens every handler here.
 		If RunProj.isINITIALIZATED Then Return
 		' Zavershit must stay the last step, and any new early exit has to reach it too.
-		Dim EventInConstructor1 As New PropertysSobyt(Настройки_окна0Отмена0.MyObj, e, Nothing, "Клик")
+		Dim Sobyt As New PropertysSobyt(Настройки_окна0Отмена0.MyObj, e, Nothing, "Клик")
 		' Cancel hides the dialog and the interval window together. Nothing is written back in
 		' this handler.
 		RunProj.GetObjFromUniqName("Настройки окна.Настройки окна").Props.Visible = "Нет"
 		RunProj.GetObjFromUniqName("Интервал.Интервал").Props.Visible = "Нет"
-		EventInConstructor1.Zavershit()
+		Sobyt.Zavershit()
 	End Sub
 
 	Public Sub Настройки_окна0Тип_фона0_Selectedindexchanged(sender As Object, e As EventArgs) Handles Настройки_окна0Тип_фона0.SelectedIndexChanged
 		If RunProj.isINITIALIZATED Then Return
-		Dim EventInConstructor2 As New PropertysSobyt(Настройки_окна0Тип_фона0.MyObj, e, Nothing, "Изменение выбранной записи")
+		Dim Sobyt As New PropertysSobyt(Настройки_окна0Тип_фона0.MyObj, e, Nothing, "Изменение выбранной записи")
 		' Selectedindex is compared as upper-cased text against "0", "1" and "2". Any other value
 		' matches no branch and leaves the height and visibility as they were.
 		If returnBoolean(UCase(RunProj.GetObjFromUniqName("Настройки окна.Тип фона").Props.Selectedindex) = UCase("0")) Then
@@ -52,12 +52,12 @@ Partial Module CodeAlg
 				RunProj.GetObjFromUniqName("Настройки окна.ОбзорФоновыйРисунок").Props.Visible = "Нет"
 				RunProj.GetObjFromUniqName("Настройки окна.Надпись3").Props.Visible = "Нет"
 		End If
-		EventInConstructor2.Zavershit()
+		Sobyt.Zavershit()
 	End Sub
 
 	Public Sub Настройки_окна0Использовать_медиа0_Checkedchanged(sender As Object, e As EventArgs) Handles Настройки_окна0Использовать_медиа0.CheckedChanged
 		If RunProj.isINITIALIZATED Then Return
-		Dim EventInConstructor3 As New PropertysSobyt(Настройки_окна0Использовать_медиа0.MyObj, e, Nothing, "Изменение отметки")
+		Dim Sobyt As New PropertysSobyt(Настройки_окна0Использовать_медиа0.MyObj, e, Nothing, "Изменение отметки")
 		' Only a Checked value equal to "Да", ignoring case, enables the pair. Anything else,
 		' including an empty value, disables both.
 		If returnBoolean(UCase(RunProj.GetObjFromUniqName("Настройки окна.Использовать медиа").Props.Checked) = UCase("Да")) Then
@@ -67,7 +67,7 @@ Partial Module CodeAlg
 				RunProj.GetObjFromUniqName("Настройки окна.Имя фонового трека").Props.Enabled = "Нет"
 				RunProj.GetObjFromUniqName("Настройки окна.ОбзорФоновыйТрек").Props.Enabled = "Нет"
 		End If
-		EventInConstructor3.Zavershit()
+		Sobyt.Zavershit()
 	End Sub
 
 End Module

@@ -9,13 +9,13 @@ Partial Module CodeAlg
         If RunProj.isINITIALIZATED Then Exit Sub
         'РазработчикДобавлено
 
-        Dim s As New PropertysSobyt(Настройки_окна0Имя_текстуры_кнопки0.MyObj, e, Nothing, "Изменение текста")
+        Dim Sobyt As New PropertysSobyt(Настройки_окна0Имя_текстуры_кнопки0.MyObj, e, Nothing, "Изменение текста")
 
         ' The two removals run in turn, each on the previous result, so "a/b'c" becomes "abc".
-        s.MyObj.obj.Props.Text = RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Replaceall(s.MyObj.obj.Props.Text, "/", "")
+        Sobyt.MyObj.obj.Props.Text = RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Replaceall(Sobyt.MyObj.obj.Props.Text, "/", "")
 
-        s.MyObj.obj.Props.Text = RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Replaceall(s.MyObj.obj.Props.Text, "'", "")
-        s.Zavershit()
+        Sobyt.MyObj.obj.Props.Text = RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Replaceall(Sobyt.MyObj.obj.Props.Text, "'", "")
+        Sobyt.Zavershit()
 
         'КонецРазработчикДобавлено
     End Sub
@@ -23,7 +23,7 @@ Partial Module CodeAlg
     Private Sub Настройки_окна0ОбзорТекстураКнопки0_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Настройки_окна0ОбзорТекстураКнопки0.Click
         If RunProj.isINITIALIZATED Then Exit Sub
         'РазработчикДобавлено
-        Dim s As New PropertysSobyt(Настройки_окна0ОбзорТекстураКнопки0.MyObj, e, Nothing, "Клик")
+        Dim Sobyt As New PropertysSobyt(Настройки_окна0ОбзорТекстураКнопки0.MyObj, e, Nothing, "Клик")
 
         RunProj.GetObjFromUniqName("Настройки окна.Текстура кнопок").Props.Showdialog()
 
@@ -35,7 +35,7 @@ Partial Module CodeAlg
         End If
 
 
-        s.Zavershit()
+        Sobyt.Zavershit()
 
         'КонецРазработчикДобавлено
     End Sub
@@ -43,7 +43,7 @@ Partial Module CodeAlg
     Private Sub Настройки_окна0Использовать_текстуру0_Checkedchanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Настройки_окна0Использовать_текстуру0.CheckedChanged
         If RunProj.isINITIALIZATED Then Exit Sub
         'РазработчикДобавлено
-        Dim s As New PropertysSobyt(Настройки_окна0Использовать_текстуру0.MyObj, e, Nothing, "Изменение отметки")
+        Dim Sobyt As New PropertysSobyt(Настройки_окна0Использовать_текстуру0.MyObj, e, Nothing, "Изменение отметки")
 
         ' Checked is read as the text "Да". The name box and the browse button are always enabled
         ' or disabled together.
@@ -60,7 +60,7 @@ Partial Module CodeAlg
         End If
 
 
-        s.Zavershit()
+        Sobyt.Zavershit()
 
         'КонецРазработчикДобавлено
     End Sub
@@ -68,7 +68,7 @@ Partial Module CodeAlg
     Private Sub Настройки_окна0Изменить_цвет_фона0_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Настройки_окна0Изменить_цвет_фона0.Click
         If RunProj.isINITIALIZATED Then Exit Sub
         'РазработчикДобавлено
-        Dim s As New PropertysSobyt(Настройки_окна0Изменить_цвет_фона0.MyObj, e, Nothing, "Клик")
+        Dim Sobyt As New PropertysSobyt(Настройки_окна0Изменить_цвет_фона0.MyObj, e, Nothing, "Клик")
 
         RunProj.GetObjFromUniqName("Настройки окна.Фоновый цвет").Props.Showdialog()
         ' The square's colour changes only when the colour dialog was not cancelled. On cancel it
@@ -79,7 +79,7 @@ Partial Module CodeAlg
         End If
 
 
-        s.Zavershit()
+        Sobyt.Zavershit()
 
         'КонецРазработчикДобавлено
     End Sub
@@ -87,7 +87,7 @@ Partial Module CodeAlg
     Private Sub Настройки_окна0Добавить_слайд0_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Настройки_окна0Добавить_слайд0.Click
         If RunProj.isINITIALIZATED Then Exit Sub
         'РазработчикДобавлено
-        Dim s As New PropertysSobyt(Настройки_окна0Добавить_слайд0.MyObj, e, Nothing, "Клик")
+        Dim Sobyt As New PropertysSobyt(Настройки_окна0Добавить_слайд0.MyObj, e, Nothing, "Клик")
 
         RunProj.GetObjFromUniqName("Настройки окна.Фоновый рисунок").Props.Showdialog()
         If returnBoolean(UCase(RunProj.GetObjFromUniqName("Настройки окна.Фоновый рисунок").Props.Wascancel) = UCase("Нет")) Then
@@ -100,7 +100,7 @@ Partial Module CodeAlg
         End If
 
 
-        s.Zavershit()
+        Sobyt.Zavershit()
 
         'КонецРазработчикДобавлено
     End Sub
@@ -108,7 +108,7 @@ Partial Module CodeAlg
     Private Sub Настройки_окна0Удалить_слайд0_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Настройки_окна0Удалить_слайд0.Click
         If RunProj.isINITIALIZATED Then Exit Sub
         'РазработчикДобавлено
-        Dim s As New PropertysSobyt(Настройки_окна0Удалить_слайд0.MyObj, e, Nothing, "Клик")
+        Dim Sobyt As New PropertysSobyt(Настройки_окна0Удалить_слайд0.MyObj, e, Nothing, "Клик")
 
         ' On an empty list the removal is skipped. With no selection, Selecteditem is passed to
         ' Itemsremove as it is.
@@ -118,7 +118,7 @@ Partial Module CodeAlg
         End If
 
 
-        s.Zavershit()
+        Sobyt.Zavershit()
 
         'КонецРазработчикДобавлено
     End Sub
@@ -126,11 +126,11 @@ Partial Module CodeAlg
     Private Sub Настройки_окна0Список_слайдов0_Created(ByVal sender As Object, ByVal e As System.EventArgs) Handles Настройки_окна0Список_слайдов0.Created
         If RunProj.isINITIALIZATED Then Exit Sub
         'РазработчикДобавлено
-        Dim s As New PropertysSobyt(Настройки_окна0Список_слайдов0.MyObj, e, Nothing, "Создание")
+        Dim Sobyt As New PropertysSobyt(Настройки_окна0Список_слайдов0.MyObj, e, Nothing, "Создание")
 
         RunProj.GetObjFromUniqName("Настройки окна.Список слайдов").Props.Itemsremove("")
 
-        s.Zavershit()
+        Sobyt.Zavershit()
 
         'КонецРазработчикДобавлено
     End Sub
@@ -138,7 +138,7 @@ Partial Module CodeAlg
     Private Sub Настройки_окна0Настройки_интервала0_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Настройки_окна0Настройки_интервала0.Click
         If RunProj.isINITIALIZATED Then Exit Sub
         'РазработчикДобавлено
-        Dim s As New PropertysSobyt(Настройки_окна0Настройки_интервала0.MyObj, e, Nothing, "Клик")
+        Dim Sobyt As New PropertysSobyt(Настройки_окна0Настройки_интервала0.MyObj, e, Nothing, "Клик")
 
         ' The interval is stored in milliseconds and shown in seconds, so 2500 is shown as 2.5.
         RunProj.GetObjFromUniqName("Интервал.Количество секунд").Props.Text = ToDouble(RunProj.GetObjFromUniqName("Интервал.Память интервала").Props.Value) / ToDouble("1000")
@@ -146,7 +146,7 @@ Partial Module CodeAlg
         ' The seconds field is filled before the interval window is made visible, so it opens with
         ' the current value.
         RunProj.GetObjFromUniqName("Интервал.Интервал").Props.Visible = "Да"
-        s.Zavershit()
+        Sobyt.Zavershit()
 
         'КонецРазработчикДобавлено
     End Sub
@@ -154,13 +154,13 @@ Partial Module CodeAlg
     Private Sub Интервал0Кнопка10_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Интервал0Кнопка10.Click
         If RunProj.isINITIALIZATED Then Exit Sub
         'РазработчикДобавлено
-        Dim s As New PropertysSobyt(Интервал0Кнопка10.MyObj, e, Nothing, "Клик")
+        Dim Sobyt As New PropertysSobyt(Интервал0Кнопка10.MyObj, e, Nothing, "Клик")
 
         ' The seconds typed are kept in milliseconds, so 2.5 is stored as 2500; Save writes them into
         ' the slide setting.
         RunProj.GetObjFromUniqName("Интервал.Память интервала").Props.Value = ToDouble(RunProj.GetObjFromUniqName("Интервал.Количество секунд").Props.Text) * ToDouble("1000")
         RunProj.GetObjFromUniqName("Интервал.Интервал").Props.Visible = "Нет"
-        s.Zavershit()
+        Sobyt.Zavershit()
 
         'КонецРазработчикДобавлено
     End Sub

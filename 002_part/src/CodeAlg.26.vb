@@ -3,10 +3,10 @@ Imports System.Reflection
 
 Partial Module CodeAlg
     Public Sub Компиляция0Скомпилировать0_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Компиляция0Скомпилировать0.Click
-        ' Does nothing while RunProj.isINITIALIZATED is True; this exit comes before se1 is
+        ' Does nothing while RunProj.isINITIALIZATED is True; this exit comes before Sobyt is
         ' created, so there is no event to close.
         If RunProj.isINITIALIZATED = True Then Exit Sub
-        Dim se1 As New PropertysSobyt(Компиляция0Скомпилировать0.MyObj, e, Nothing, "Клик")
+        Dim Sobyt As New PropertysSobyt(Компиляция0Скомпилировать0.MyObj, e, Nothing, "Клик")
         ' The loop counter is kept as text in a shared object and turned into a number at every
         ' use, so it must be reset to "0" before each loop.
         RunProj.GetObjFromUniqName("Компиляция.ЦиклКомпилирования").Props.Value = "0"
@@ -81,14 +81,14 @@ lbll1:
             RunProj.GetObjFromUniqName("Компиляция.Компиляция").Props.Visible = "Нет"
         End If
         ' Closes the event opened at the start, on both branches.
-        se1.Zavershit()
+        Sobyt.Zavershit()
     End Sub
 
     Public Sub Распаковка0Надпись70_Created(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Распаковка0Надпись70.Created
         If RunProj.isINITIALIZATED = True Then Exit Sub
-        Dim se1 As New PropertysSobyt(Распаковка0Надпись70.MyObj, e, Nothing, "Создание")
+        Dim Sobyt As New PropertysSobyt(Распаковка0Надпись70.MyObj, e, Nothing, "Создание")
         ' The label holds the path of the packed player from the start, as compiling writes it.
         RunProj.GetObjFromUniqName("Распаковка.Надпись7").Props.Text = peremens.Papks(LCase("папка проекта")) & "\Compil\" & "\compil.dll"
-        se1.Zavershit()
+        Sobyt.Zavershit()
     End Sub
 End Module

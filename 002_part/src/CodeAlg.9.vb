@@ -15,13 +15,13 @@ Partial Module CodeAlg
 
 
         ' While the project is still initialising, the event is ignored. This exit comes before
-        ' puobj exists, so there is nothing for Zavershit to close.
+        ' Sobyt exists, so there is nothing for Zavershit to close.
         If RunProj.isINITIALIZATED Then Exit Sub
 
 
-        ' This object is paired with puobj.Zavershit() at the end of the handler. Every path that
+        ' This object is paired with Sobyt.Zavershit() at the end of the handler. Every path that
         ' passes this line reaches that call, including the recursive one with e = Nothing.
-        Dim puobj As New PropertysSobyt(Главное_окно0Фоновый_рисунок0.MyObj, e, Nothing, "Отжатие кнопки мыши")
+        Dim Sobyt As New PropertysSobyt(Главное_окно0Фоновый_рисунок0.MyObj, e, Nothing, "Отжатие кнопки мыши")
         '//--------------------
         'Номер кнопки
         '//--------------------
@@ -335,7 +335,7 @@ Partial Module CodeAlg
 
         ' This closes the object created at the start, after all property changes, including those
         ' made by the recursive call.
-        puobj.Zavershit()
+        Sobyt.Zavershit()
     End Sub
 
 End Module
