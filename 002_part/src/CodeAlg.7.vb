@@ -326,7 +326,7 @@ peremens.RunProj.GetObjFromUniqName("Главное окно.Значение о
 Sobyt.Zavershit()
 End Sub
 
-Public Sub Главное_окно0Кнопки2_Mousedown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Главное_окно0Кнопки1.MouseDown, Главное_окно0Кнопки2.MouseDown, Главное_окно0Кнопки3.MouseDown, Главное_окно0Кнопки4.MouseDown, Главное_окно0Кнопки5.MouseDown, Главное_окно0Кнопки6.MouseDown, Главное_окно0Кнопки7.MouseDown, Главное_окно0Кнопки8.MouseDown, Главное_окно0Кнопки9.MouseDown, Главное_окно0Кнопки10.MouseDown, Главное_окно0Кнопки11.MouseDown
+Public Sub Главное_окно0Кнопки_Mousedown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Главное_окно0Кнопки1.MouseDown, Главное_окно0Кнопки2.MouseDown, Главное_окно0Кнопки3.MouseDown, Главное_окно0Кнопки4.MouseDown, Главное_окно0Кнопки5.MouseDown, Главное_окно0Кнопки6.MouseDown, Главное_окно0Кнопки7.MouseDown, Главное_окно0Кнопки8.MouseDown, Главное_окно0Кнопки9.MouseDown, Главное_окно0Кнопки10.MouseDown, Главное_окно0Кнопки11.MouseDown
 If peremens.RunProj.isINITIALIZATED = True Then
 Exit Sub
 End If
