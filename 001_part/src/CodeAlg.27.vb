@@ -12,21 +12,21 @@ Partial Module CodeAlg
 
             ' ПодЦикл2 is shared object state that survives between ticks. The loop stops when it
             ' equals the item count.
-            While peremens.returnBoolean(CStr(peremens.RunProj.GetObjFromUniqName("Главное окно.ПодЦикл2").Props.Value <> peremens.RunProj.GetObjFromUniqName("Главное окно.Атрибуты кнопок").Props.Itemscount))
+            While peremens.returnBoolean(peremens.RunProj.GetObjFromUniqName("Главное окно.ПодЦикл2").Props.Value <> peremens.RunProj.GetObjFromUniqName("Главное окно.Атрибуты кнопок").Props.Itemscount)
                 ' Lets other queued events run while the loop works, so they can see the counter
                 ' partway through.
                 Application.DoEvents()
                 ' Each entry is split on apostrophes. Field 1 is the entry type, compared to
                 ' "regedit" without regard to case.
-                If peremens.returnBoolean(CStr(UCase(peremens.RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Split(peremens.RunProj.GetObjFromUniqName("Главное окно.Атрибуты кнопок").Props.Itemsitem(peremens.RunProj.GetObjFromUniqName("Главное окно.ПодЦикл2").Props.Value), "'", 1)) = UCase("regedit"))) Then
+                If peremens.returnBoolean(UCase(peremens.RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Split(peremens.RunProj.GetObjFromUniqName("Главное окно.Атрибуты кнопок").Props.Itemsitem(peremens.RunProj.GetObjFromUniqName("Главное окно.ПодЦикл2").Props.Value), "'", 1)) = UCase("regedit")) Then
                     peremens.RunProj.GetObjFromUniqName("Главное окно.Проверка реестра").Props.Value = peremens.RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Split(peremens.RunProj.GetObjFromUniqName("Главное окно.Атрибуты кнопок").Props.Itemsitem(peremens.RunProj.GetObjFromUniqName("Главное окно.ПодЦикл2").Props.Value), "'", 2)
-                    If peremens.returnBoolean(CStr(UCase(peremens.RunProj.GetObjFromUniqName("_Полезные объекты._Реестр").Props.Existkey(peremens.RunProj.GetObjFromUniqName("Главное окно.Проверка реестра").Props.Value)) = UCase("Да"))) Then
+                    If peremens.returnBoolean(UCase(peremens.RunProj.GetObjFromUniqName("_Полезные объекты._Реестр").Props.Existkey(peremens.RunProj.GetObjFromUniqName("Главное окно.Проверка реестра").Props.Value)) = UCase("Да")) Then
                         ' When the key exists, its value replaces the key path. Otherwise the raw
                         ' path text stays and is tested as a file path below.
                         peremens.RunProj.GetObjFromUniqName("Главное окно.Проверка реестра").Props.Value = peremens.RunProj.GetObjFromUniqName("_Полезные объекты._Реестр").Props.Key(peremens.RunProj.GetObjFromUniqName("Главное окно.Проверка реестра").Props.Value)
                     End If
                     ' Only the answer "Нет" disables the button. Any other answer enables it.
-                    If peremens.returnBoolean(CStr(UCase(peremens.RunProj.GetObjFromUniqName("_Полезные объекты._Файлы и папки").Props.Existfile(peremens.RunProj.GetObjFromUniqName("Главное окно.Проверка реестра").Props.Value)) = UCase("Нет"))) Then
+                    If peremens.returnBoolean(UCase(peremens.RunProj.GetObjFromUniqName("_Полезные объекты._Файлы и папки").Props.Existfile(peremens.RunProj.GetObjFromUniqName("Главное окно.Проверка реестра").Props.Value)) = UCase("Нет")) Then
                         ' The button name is built from the counter; for example, counter 3 gives
                         ' "Главное окно.Кнопки[3]".
                         peremens.RunProj.GetObjFromUniqName("Главное окно.Кнопки[" & peremens.RunProj.GetObjFromUniqName("Главное окно.ПодЦикл2").Props.Value & "]").Props.Enabled = "Нет"
@@ -34,7 +34,7 @@ Partial Module CodeAlg
                         peremens.RunProj.GetObjFromUniqName("Главное окно.Кнопки[" & peremens.RunProj.GetObjFromUniqName("Главное окно.ПодЦикл2").Props.Value & "]").Props.Enabled = "Да"
                     End If
                 End If
-                peremens.RunProj.GetObjFromUniqName("Главное окно.ПодЦикл2").Props.Value = peremens.ToDouble(CStr(peremens.RunProj.GetObjFromUniqName("Главное окно.ПодЦикл2").Props.Value)) + peremens.ToDouble("1")
+                peremens.RunProj.GetObjFromUniqName("Главное окно.ПодЦикл2").Props.Value = peremens.ToDouble(peremens.RunProj.GetObjFromUniqName("Главное окно.ПодЦикл2").Props.Value) + peremens.ToDouble("1")
             End While
             ' Resets the counter so the next tick starts again from 1.
             peremens.RunProj.GetObjFromUniqName("Главное окно.ПодЦикл2").Props.Value = "1"

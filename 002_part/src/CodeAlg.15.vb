@@ -3,7 +3,7 @@ Partial Module CodeAlg
     Public Sub Главное_окно0История_создания_кнопок0_Created(ByVal sender As Object, ByVal e As System.EventArgs) Handles Главное_окно0История_создания_кнопок0.Created
         ' Nothing runs while the project is still initializing.
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim Sobyt As New PropertysSobyt(CType(Главное_окно0История_создания_кнопок0, runL).MyObj, e, Nothing, "Создание")
+        Dim Sobyt As New PropertysSobyt(Главное_окно0История_создания_кнопок0.MyObj, e, Nothing, "Создание")
 
         RunProj.GetObjFromUniqName("Главное окно.История создания кнопок").Props.Itemsremove("")
 
@@ -12,7 +12,7 @@ Partial Module CodeAlg
 
     Public Sub Главное_окно0МенюФайл_Пункт60_Mouseenter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Главное_окно0МенюФайл_Пункт60.MouseEnter
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim Sobyt As New PropertysSobyt(CType(Главное_окно0МенюФайл_Пункт60, runMMs).MyObj, e, Nothing, "Наведение курсора")
+        Dim Sobyt As New PropertysSobyt(Главное_окно0МенюФайл_Пункт60.MyObj, e, Nothing, "Наведение курсора")
 
         ' This is checked on hover, so items 1 and 2 reflect the current selection before the menu
         ' opens. They are enabled only while a button number is selected.
@@ -29,7 +29,7 @@ Partial Module CodeAlg
 
     Public Sub Главное_окно0МенюФайл_Пункт30_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Главное_окно0МенюФайл_Пункт30.Click
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim Sobyt As New PropertysSobyt(CType(Главное_окно0МенюФайл_Пункт30, runMMs).MyObj, e, Nothing, "Клик")
+        Dim Sobyt As New PropertysSobyt(Главное_окно0МенюФайл_Пункт30.MyObj, e, Nothing, "Клик")
 
         ' Runs from the stored counter and stops only when its text equals "21", so the counter
         ' has to land on exactly "21". Starting from "1", it clears and hides buttons 1 to 20.
@@ -65,7 +65,7 @@ Partial Module CodeAlg
 
     Public Sub Главное_окно0МенюФайл_Пункт20_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Главное_окно0МенюФайл_Пункт20.Click
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim Sobyt As New PropertysSobyt(CType(Главное_окно0МенюФайл_Пункт20, runMMs).MyObj, e, Nothing, "Клик")
+        Dim Sobyt As New PropertysSobyt(Главное_окно0МенюФайл_Пункт20.MyObj, e, Nothing, "Клик")
 
         ' The file menu item reuses the context-menu handler, so both paths run the same code. It
         ' passes Nothing as the event arguments.
@@ -75,7 +75,7 @@ Partial Module CodeAlg
 
     Public Sub Главное_окно0МенюФайл_Пункт10_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Главное_окно0МенюФайл_Пункт10.Click
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim Sobyt As New PropertysSobyt(CType(Главное_окно0МенюФайл_Пункт10, runMMs).MyObj, e, Nothing, "Клик")
+        Dim Sobyt As New PropertysSobyt(Главное_окно0МенюФайл_Пункт10.MyObj, e, Nothing, "Клик")
 
         ' Same as above: this shares the context-menu handler's body.
         Call Главное_окно0ПКМ_для_кнопок_Пункт10_Click(Главное_окно0ПКМ_для_кнопок_Пункт10, Nothing)
@@ -84,7 +84,7 @@ Partial Module CodeAlg
 
     Public Sub Главное_окно0Слайд_влево0_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Главное_окно0Слайд_влево0.Click
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim Sobyt As New PropertysSobyt(CType(Главное_окно0Слайд_влево0, runB).MyObj, e, Nothing, "Клик")
+        Dim Sobyt As New PropertysSobyt(Главное_окно0Слайд_влево0.MyObj, e, Nothing, "Клик")
 
         ' Stops at index 0, so the left arrow never moves before the first slide.
         If returnBoolean(RunProj.GetObjFromUniqName("Главное окно.Слайды прокрутки").Props.Selectedindex <> "0") Then
@@ -96,7 +96,7 @@ Partial Module CodeAlg
 
     Public Sub Главное_окно0Слайд_вправо0_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Главное_окно0Слайд_вправо0.Click
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim Sobyt As New PropertysSobyt(CType(Главное_окно0Слайд_вправо0, runB).MyObj, e, Nothing, "Клик")
+        Dim Sobyt As New PropertysSobyt(Главное_окно0Слайд_вправо0.MyObj, e, Nothing, "Клик")
 
         ' Stops at the last index, which is the item count minus one. With 5 slides the index goes
         ' no further than 4.
@@ -109,7 +109,7 @@ Partial Module CodeAlg
 
     Public Sub Главное_окно0Слайды_прокрутки0_Selectedindexchanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Главное_окно0Слайды_прокрутки0.SelectedIndexChanged
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim Sobyt As New PropertysSobyt(CType(Главное_окно0Слайды_прокрутки0, runL).MyObj, e, Nothing, "Изменение выбранной записи")
+        Dim Sobyt As New PropertysSobyt(Главное_окно0Слайды_прокрутки0.MyObj, e, Nothing, "Изменение выбранной записи")
 
         ' An empty selection leaves the current background picture in place. Otherwise the
         ' selected item's text becomes the image.
@@ -121,7 +121,7 @@ Partial Module CodeAlg
 
     Public Sub Главное_окно0Слайды_прокрутки0_Created(ByVal sender As Object, ByVal e As System.EventArgs) Handles Главное_окно0Слайды_прокрутки0.Created
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim Sobyt As New PropertysSobyt(CType(Главное_окно0Слайды_прокрутки0, runL).MyObj, e, Nothing, "Создание")
+        Dim Sobyt As New PropertysSobyt(Главное_окно0Слайды_прокрутки0.MyObj, e, Nothing, "Создание")
 
         ' Drops a blank entry from the slide list once it is created.
         RunProj.GetObjFromUniqName("Главное окно.Слайды прокрутки").Props.Itemsremove("")
