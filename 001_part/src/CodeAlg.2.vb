@@ -1,2 +1,0 @@
-Partial Module CodeAlg
-End Module
